@@ -1,0 +1,80 @@
+Imports System.Windows.Forms
+Module Mod_Packet
+
+    Private ReadOnly PL_List As New System.Collections.ArrayList(New String() {"255",
+                                                                                "128",
+                                                                                "64",
+                                                                                "32"})
+
+    ''' <summary>
+    ''' When PacketLenght matches no entry exactly, index 1 ("128") is selected. The fallback is not
+    ''' passed back to the caller.
+    ''' </summary>
+    Public Sub FillPacketPacketLength(CmbBox As ComboBox, PacketLenght As String)
+        ' The warning does not stop the fill. The combo box is still rebuilt.
+        If Not FormFilling Then MsgBox("FillPacketPacketLength() Internal error")
+        Dim Index As Integer
+        Dim SelectedIndex As Integer = 1
+        With CmbBox
+            Index = 0
+            .Items.Clear()
+            For Each Size As String In PL_List
+                If Size = PacketLenght Then SelectedIndex = Index
+                .Items.Add(Size)
+                Index += 1
+            Next
+            .SelectedIndex = SelectedIndex
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' An out-of-range value is replaced by the control's Minimum, not by the nearest bound. The
+    ''' check comes first because setting Value outside the range throws. The caller should store
+    ''' the returned value.
+    ''' </summary>
+    Public Function FillPacketMaxRetries(NumUpDown As NumericUpDown, MaxRetries As Integer) As Integer
+        If Not FormFilling Then MsgBox("FillPacketMaxRetries() Internal error")
+        Dim RetVal As Integer = MaxRetries
+        With NumUpDown
+            'if the value is not in the range recalculate 
+            If MaxRetries > .Maximum Or MaxRetries < .Minimum Then
+                RetVal = CInt(.Minimum)
+            End If
+            .Value = RetVal
+        End With
+        Return RetVal
+    End Function
+
+    ''' <summary>
+    ''' Uses the same range rule as FillPacketMaxRetries.
+    ''' </summary>
+    Public Function FillPacketMaxStreams(NumUpDown As NumericUpDown, MaxStreams As Integer) As Integer
+        If Not FormFilling Then MsgBox("FillPacketMaxStreams() Internal error")
+        Dim RetVal As Integer = MaxStreams
+        With NumUpDown
+            'if the value is not in the range recalculate 
+            If MaxStreams > .Maximum Or MaxStreams < .Minimum Then
+                RetVal = CInt(.Minimum)
+            End If
+            .Value = RetVal
+        End With
+        Return RetVal
+    End Function
+
+    ''' <summary>
+    ''' Uses the same range rule as FillPacketMaxRetries.
+    ''' </summary>
+    Public Function FillPacketMaxFrames(NumUpDown As NumericUpDown, MaxFrames As Integer) As Integer
+        If Not FormFilling Then MsgBox("FillPacketMaxFrames() Internal error")
+        Dim RetVal As Integer = MaxFrames
+        With NumUpDown
+            'if the value is not in the range recalculate 
+            If MaxFrames > .Maximum Or MaxFrames < .Minimum Then
+                RetVal = CInt(.Minimum)
+            End If
+            .Value = RetVal
+        End With
+        Return RetVal
+    End Function
+
+End Module
