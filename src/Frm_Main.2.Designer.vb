@@ -276,7 +276,7 @@ Partial Class Frm_Main
         Me.ToolStripSeparator3 = New System.Windows.Forms.ToolStripSeparator()
         Me.UserManualPDFToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.YoutubeChannelToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.DWSWebsiteToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.TELROTIAWebsiteToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator()
         Me.ProbleemoplossingsinformatieToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.DebugStartupScriptToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -616,7 +616,6 @@ Partial Class Frm_Main
         Me.LblTabGeneral.AccessibleDescription = "Dit is een test"
         Me.LblTabGeneral.AccessibleName = "test"
         Me.LblTabGeneral.BackColor = System.Drawing.Color.Gold
-        Me.LblTabGeneral.LiveSetting = System.Windows.Forms.Automation.AutomationLiveSetting.Assertive
         Me.LblTabGeneral.Location = New System.Drawing.Point(7, -42)
         Me.LblTabGeneral.Name = "LblTabGeneral"
         Me.LblTabGeneral.Size = New System.Drawing.Size(620, 36)

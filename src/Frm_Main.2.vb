@@ -184,26 +184,24 @@ Partial Public Class Frm_Main
             Proc_stop(ProgramPaths.ProcAprsis32, False)
             Wait(1000)
 
-            With WinlinkConfig
                 ' Setting the latitude and longitude text below is not guarded by FormFilling.
                 ' Their TextChanged handlers therefore run and store the values parsed back from
                 ' the displayed text.
                 If (Aprsis32_readpos(XmlAprsis)) Then
-                    TxbLocLatitude.Text = DoubleToString(.Sitedata.Latitude)
-                    TxbLocLongitude.Text = DoubleToString(.Sitedata.Longitude)
+                    TxbLocLatitude.Text = DoubleToString(Sitedata.Latitude)
+                    TxbLocLongitude.Text = DoubleToString(Sitedata.Longitude)
 
-                    .Sitedata.Locator = LatLon2MH(WinlinkConfig.Sitedata.Latitude, WinlinkConfig.Sitedata.Longitude)
+                    Sitedata.Locator = LatLon2MH(WinlinkConfig.Sitedata.Latitude, WinlinkConfig.Sitedata.Longitude)
 
                     FormFilling = True
-                    TxbLocMHLocator.Text = .Sitedata.Locator
+                    TxbLocMHLocator.Text = Sitedata.Locator
 
-                    .Sitedata.LocationUseMh = False
+                    Sitedata.LocationUseMh = False
                     TxbLocMHLocator.BackColor = Color.White
                     TxbLocLatitude.BackColor = Color.LightGreen
                     TxbLocLongitude.BackColor = Color.LightGreen
                     FormFilling = False
                 End If
-            End With
 
             BtnLocGetAPRSISPosition.Text = m_Lang.Translate_Text("ITEM0213", "", "", "")
             BtnLocGetAPRSISPosition.Enabled = True
@@ -522,7 +520,7 @@ Partial Public Class Frm_Main
         IniReadSiteData()
         IniReadSingleStation()
         Fill_StationInfo_Tab()
-        Fill_WELDEDEXPacketTab()
+        Fill_PH3JPacketTab()
         Call SetMainWindowTitle()
     End Sub
 
@@ -658,7 +656,7 @@ Partial Public Class Frm_Main
 
     Private Sub UseWELDEDEXBetaVersionsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles UseWELDEDEXBetaVersionsToolStripMenuItem.Click
         UseWELDEDEXBetaVersionsToolStripMenuItem.Checked = Not UseWELDEDEXBetaVersionsToolStripMenuItem.Checked
-        WinlinkConfig.Sitedata.UseWELDEDEXBetaVersions = UseWELDEDEXBetaVersionsToolStripMenuItem.Checked
+        WinlinkConfig.Sitedata.UsePH3JBetaVersions = UseWELDEDEXBetaVersionsToolStripMenuItem.Checked
 
         ' After the flag changes, the check file is re-evaluated and the program info tab and menu
         ' colours are refreshed.

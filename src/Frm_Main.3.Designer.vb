@@ -505,7 +505,6 @@ Partial Class Frm_Main
         '   LblTabWELDEDEXPacketInfo
         '
         LblTabWELDEDEXPacketInfo.BackColor = System.Drawing.Color.PaleGoldenrod
-        LblTabWELDEDEXPacketInfo.LiveSetting = System.Windows.Forms.Automation.AutomationLiveSetting.Assertive
         LblTabWELDEDEXPacketInfo.Location = New System.Drawing.Point(5, 1)
         LblTabWELDEDEXPacketInfo.Name = "LblTabWELDEDEXPacketInfo"
         LblTabWELDEDEXPacketInfo.Size = New System.Drawing.Size(615, 36)

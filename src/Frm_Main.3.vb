@@ -95,7 +95,7 @@ Partial Public Class Frm_Main
     End Sub
 
 
-    Private Sub DWSWebsiteToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DWSWebsiteToolStripMenuItem.Click
+    Private Sub DWSWebsiteToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TELROTIAWebsiteToolStripMenuItem.Click
         Dim strURL As String
 
         strURL = AppDefaults.DWS_URL
@@ -529,7 +529,7 @@ Partial Public Class Frm_Main
 
         ' Reset to GreenOK just before CheckItemsFromCheckFile and SetColorMenuStrip, so the menu
         ' colour comes from this pass and not from a status left by an earlier check.
-        TheCheckStatus = CheckStatus.GreenOK
+        TheCheckStatus = CheckStatus.Green
         CheckItemsFromCheckFile()
         SetColorMenuStrip()
         Fill_SyncFolder_Tab()

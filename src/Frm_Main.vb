@@ -106,10 +106,10 @@ Partial Public Class Frm_Main
         ' does not clear TNCPort.
         If TNCHasMultiplePorts(SingleStation.TNCType) Then
             Lbl_WELDEDEX_TNC_Port.Visible = True
-            CmbPHJ3J_TNCPortNumber.Visible = True
+            CmbOBVIFEN_TNCPortNumber.Visible = True
         Else
             Lbl_WELDEDEX_TNC_Port.Visible = False
-            CmbPHJ3J_TNCPortNumber.Visible = False
+            CmbOBVIFEN_TNCPortNumber.Visible = False
         End If
 
         With Sitedata
@@ -125,7 +125,7 @@ Partial Public Class Frm_Main
                             SingleStation.Frequency = "101.010"
                             TxbSingleRMSFrequency.Text = SingleStation.Frequency
                             SingleStation.TNCViaTCP = True
-                            SingleStation.TNCTCPHost = AppDefaults.WELDEDEX_TNCTCPHOST_VIRTUALETHER
+                            SingleStation.TNCTCPHost = AppDefaults.PH3J_TNCTCPHOST_VIRTUALETHER
                             SingleStation.TNCTCPPort = SingleStation.Default_TNCTCPPort
                             ' Checked is set while FormFilling is still False, so any handler on
                             ' this radio button runs. The TCP text boxes below are filled with the
@@ -238,11 +238,11 @@ Partial Public Class Frm_Main
 
     End Sub
 
-    Private Sub CmbPHJ3J_TNCPortNumber_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CmbPHJ3J_TNCPortNumber.SelectedIndexChanged
+    Private Sub CmbPHJ3J_TNCPortNumber_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CmbOBVIFEN_TNCPortNumber.SelectedIndexChanged
         If FormFilling Then Exit Sub
 
         UserInteraction()
-        SingleStation.TNCPort = CmbPHJ3J_TNCPortNumber.Text
+        SingleStation.TNCPort = CmbOBVIFEN_TNCPortNumber.Text
     End Sub
 
 
@@ -675,5 +675,107 @@ Partial Public Class Frm_Main
         DualRMS_Second.MaxStreams = NudUHFMaxStreams.Value
     End Sub
 
+    ''' <summary>
+    ''' Opens the main window with the settings of DWC.ini for the saved profile and basic mode.
+    ''' </summary>
+    Public Sub Laad_FrmMain()
+        GetCommPortList()
+        Init_app()
+        ResetUserInteraction()
+        Show()
+    End Sub
+
+    Public Sub SetMainWindowTitle()
+        If Sitedata.BasicMode = "Dual RMS / Relay Trimode" Then
+            Text = cThisApp.Title & ", " & DualRMS_First.Callsign & ", " & DualRMS_Second.Callsign
+        Else
+            Text = cThisApp.Title & ", " & SingleStation.Callsign
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The menu bar takes the colour of the check status.
+    ''' </summary>
+    Public Sub SetColorMenuStrip()
+        Select Case TheCheckStatus
+            Case CheckStatus.Green
+                MenuStrip1.BackColor = Status_Color_Green
+            Case CheckStatus.Beta
+                MenuStrip1.BackColor = Status_Color_Beta
+            Case CheckStatus.Amber
+                MenuStrip1.BackColor = Status_Color_Amber
+            Case CheckStatus.Red
+                MenuStrip1.BackColor = Status_Color_Red
+            Case Else
+                MenuStrip1.BackColor = Status_Color_Unknown
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' Undoes a previous Switch_basicmode: all tab pages in designer order and the controls it hides.
+    ''' </summary>
+    Public Sub RefreshForm()
+        TabControl1.TabPages.Clear()
+        TabControl1.TabPages.AddRange({Tab_General, Tab_StationInfo, Tab_WELDEDEX_Packet, Tab_StationInfoDualRMS, Tab_VHF_RMS, Tab_UHF_RMS, Tab_ProgramStatus, Tab_SyncFolder})
+        For Each Ctrl As Control In {RdbModeWinlinkExpress, RdbModeWinlinkExpressNP, RdbModePacket, RdbModePacketRelay, RdbModeRelayExpress, RdbModeDualVHFUHF, NudMaxStreams, LblMaxStreams}
+            Ctrl.Visible = True
+        Next
+    End Sub
+
+    Public Sub Fill_LocalIPAddresses(ByRef Host As String)
+        FillLocalIPAddresses(CmbWELDEDEX_LocalIPaddresses, Host)
+    End Sub
+
+    Public Sub Fill_LocalIPAddresses_DualRMS(ByRef Host As String)
+        FillLocalIPAddresses(CmbLocalIPAddress, Host)
+    End Sub
+
+    ''' <summary>
+    ''' Lists the IPv4 addresses of this computer and selects Host; a Host not in the list becomes the
+    ''' first address.
+    ''' </summary>
+    Private Sub FillLocalIPAddresses(CmbBox As ComboBox, ByRef Host As String)
+        CmbBox.Items.Clear()
+        CmbBox.Items.AddRange(Split(GetIpAddresses(), ";"))
+        If Not CmbBox.Items.Contains(Host) Then Host = CmbBox.Items(0)
+        CmbBox.SelectedItem = Host
+    End Sub
+
+    ''' <summary>
+    ''' Language menu option was selected.
+    ''' </summary>
+    Public Sub MyLanguageMenuItems_Click(sender As Object, e As EventArgs)
+        Dim MyItem As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
+
+        m_Lang.Language = MyItem.Name
+        For Each Toolstripitem As ToolStripMenuItem In LanguageToolStripMenuItem.DropDownItems
+            Toolstripitem.CheckState = CheckState.Unchecked
+        Next
+        MyItem.CheckState = CheckState.Checked
+        Do_translate()
+    End Sub
+
+    ''' <summary>
+    ''' The name typed in the profile box becomes a new profile holding the current settings. An
+    ''' existing name is loaded instead.
+    ''' </summary>
+    Public Sub EnterNewProfileToList()
+        Dim NewProfile As String = CmbProfiles.Text
+        If Check_profile(NewProfile) Then
+            CmbProfiles.SelectedItem = NewProfile
+            Exit Sub
+        End If
+        ' The current settings are saved under the old profile, then written again under the new one.
+        IniWriteSiteData()
+        IniWriteSingleStation()
+        StrProfileList = StrProfileList & "," & NewProfile
+        StrProfileDefault = NewProfile
+        IniWriteSettings()
+        IniWriteSiteData()
+        IniWriteSingleStation()
+        Toolstripstatus_profile()
+        Fill_StationInfo_Tab()
+        SetMainWindowTitle()
+    End Sub
 
 End Class

@@ -88,15 +88,4 @@ Public Class IniFile
         NativeMethods.WritePrivateProfileString(Nothing, Nothing, Nothing, strFilename)
     End Sub
 
-    Private Class NativeMethods
-
-        <DllImport("kernel32", EntryPoint:="WritePrivateProfileString", CharSet:=CharSet.Unicode)>
-        Public Shared Function WritePrivateProfileString(section As String, key As String, val As String, filePath As String) As Boolean
-        End Function
-
-        <DllImport("kernel32", EntryPoint:="GetPrivateProfileString", CharSet:=CharSet.Unicode)>
-        Public Shared Function GetPrivateProfileString(section As String, key As String, def As String, retVal As StringBuilder, size As Integer, filePath As String) As Integer
-        End Function
-
-    End Class
 End Class

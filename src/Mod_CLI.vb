@@ -52,7 +52,7 @@ Module Mod_CLI
         'words(0) is the command (autorun)
         'words(N) are the other commandline parameters
 
-        log(" command string = " & command_line, "I", 1)
+        Logger("I", " command string = " & command_line)
         ' Returns without touching Reason.
         If command_line = "" Then
             Return False
@@ -65,7 +65,7 @@ Module Mod_CLI
             ' Exactly the command plus two name=value words. Any other count stops the whole
             ' application here, so no caller sees a False for it.
             If words.Count <> 3 Then
-                log("Missing parameter(s) , got this : " & command_line & " please be sure you run the latest version of the UIView32 mapserver", "E", 1)
+                Logger("E", "Missing parameter(s) , got this : " & command_line & " please be sure you run the latest version of the UIView32 mapserver")
                 Reason = m_Lang.Translate_Text("CLI_Missing_Parameters", command_line, "", "")
                 End
             End If
@@ -82,7 +82,7 @@ Module Mod_CLI
                 If ecode > 0 Then
                     parameter_value(i) = Mid(words(i), ecode + 1)
                     parameter_name(i) = Mid(words(i), 1, ecode - 1)
-                    log("arg " & i & " : " & parameter_name(i) & " = " & parameter_value(i), "I", 3)
+                    Logger("I", "arg " & i & " : " & parameter_name(i) & " = " & parameter_value(i))
 
                     With commandline
                         ' Names match case-sensitively, so "Profile=x" is an unknown parameter. A
@@ -130,10 +130,10 @@ Module Mod_CLI
             Else
 
                 If errormessage <> "" Then
-                    log("Commandline Error : " & errormessage, "E", 1)
+                    Logger("E", "Commandline Error : " & errormessage)
                     Reason = errormessage
                 Else
-                    log("Missing parameter value : " & errormessage, "E", 1)
+                    Logger("E", "Missing parameter value : " & errormessage)
                     Reason = "missing arguments. "
                 End If
 
@@ -141,7 +141,7 @@ Module Mod_CLI
             End If
         Else
             'return False when we missed the autorun or uiview command
-            log("Unknown command line, got  : " & command_line, "E", 1)
+            Logger("E", "Unknown command line, got  : " & command_line)
             Reason = m_Lang.Translate_Text("CLI_Unknown_Command_Line", command_line, "", "")
             Return False
         End If

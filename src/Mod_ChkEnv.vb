@@ -38,6 +38,17 @@ Module Mod_ChkEnv
     End Enum
 
     ''' <summary>
+    ''' The check status under the names the usage report uses, one letter each.
+    ''' </summary>
+    Public Enum RC
+        CU_INI_File_Not_Exist = CheckStatus.Unknown
+        CU_OK = CheckStatus.Green
+        CU_DLLError = CheckStatus.Beta
+        CU_Abondoned = CheckStatus.Amber
+        CU_Not_Initialise = CheckStatus.Red
+    End Enum
+
+    ''' <summary>
     ''' This holds one temp-file search: a root directory and a GetFiles wildcard applied
     ''' recursively by WalkTree.
     ''' </summary>
@@ -257,7 +268,7 @@ Module Mod_ChkEnv
                     Dim temp As String
                     temp = .ErrorMessage
                     Select Case (.UpdateState)
-                        Case UpdateStateEnum.ErrorDuringDownload
+                        Case UpdateStates.ErrorDuringDownload
                             ' Download errors are matched on the HTTP status text inside the error
                             ' message and replaced with translated text.
                             If temp.Contains("(403)") Then
@@ -266,7 +277,7 @@ Module Mod_ChkEnv
                             If temp.Contains("(404)") Then
                                 temp = m_Lang.Translate_Text("TEXT0251", "", "", "")
                             End If
-                        Case UpdateStateEnum.ErrorDuringInstall
+                        Case UpdateStates.ErrorDuringInstall
                             If temp.Contains("Path not found") Then
                                 temp = m_Lang.Translate_Text("TEXT0252", "", "", "")
                             End If
@@ -1392,7 +1403,7 @@ Module Mod_ChkEnv
             'get non-configured drive
             If Drive <> strMyDrive Then
                 'check if there is a dws folder on that drive
-                If My.Computer.FileSystem.DirectoryExists(Drive & AppDefaults.DWS_DEFAULT_ROOTFOLDER) Then
+                If Directory.Exists(Drive & AppDefaults.DWS_DEFAULT_ROOTFOLDER) Then
                     If ErrorMsg <> "" Then
                         ErrorMsg = ErrorMsg & ", " & Drive
                     Else
@@ -1426,7 +1437,7 @@ Module Mod_ChkEnv
         strTempFilePath = strCheckFileLocalFolder & System.IO.Path.DirectorySeparatorChar & strCheckFileName & ".tmp"
 
         GetCheckFile = True
-        If cThisApp.InternetAvailable() Then
+        If cThisApp.InternetAvailable Then
 
             'Save current checkfile
             'move old file as backup
@@ -1548,6 +1559,71 @@ Module Mod_ChkEnv
         strReturn = My.Computer.Registry.GetValue(strKey, strSubKey, Nothing)
         RegKeyValue = strReturn
     End Function
+
+    ''' <summary>
+    ''' Pings the configured test host; sets and returns cThisApp.InternetAvailable, and sets
+    ''' cThisApp.NetworkAvailable.
+    ''' </summary>
+    Public Function InternetAvailable() As Boolean
+        cThisApp.NetworkAvailable = My.Computer.Network.IsAvailable
+        Try
+            cThisApp.InternetAvailable = cThisApp.NetworkAvailable AndAlso My.Computer.Network.Ping(AppDefaults.URL_TEST_INTERNET_CONNECTION)
+        Catch
+            cThisApp.InternetAvailable = False
+        End Try
+        Return cThisApp.InternetAvailable
+    End Function
+
+    Private Function HostsFile() As String
+        Return Environment.GetFolderPath(Environment.SpecialFolder.System) & "\drivers\etc\hosts"
+    End Function
+
+    ''' <summary>
+    ''' The address of strHostName in the hosts file, or "".
+    ''' </summary>
+    Public Function IPEtcHost(ByVal strHostName As String) As String
+        blnHostsFilePresent = File.Exists(HostsFile())
+        If blnHostsFilePresent Then
+            For Each strLine As String In File.ReadAllLines(HostsFile())
+                Dim Fields() As String = Split(Trim(Split(strLine, "#")(0).Replace(vbTab, " ")), " ")
+                If Fields.Skip(1).Any(Function(f) f.ToUpper = strHostName.ToUpper) Then Return Fields(0)
+            Next
+        End If
+        Return ""
+    End Function
+
+    ''' <summary>
+    ''' The first IPv4 address the DNS resolver gives for strHostName, or "".
+    ''' </summary>
+    Public Function IPDNS(ByVal strHostName As String) As String
+        Try
+            For Each Address As System.Net.IPAddress In System.Net.Dns.GetHostAddresses(strHostName)
+                If Address.AddressFamily = System.Net.Sockets.AddressFamily.InterNetwork Then Return Address.ToString
+            Next
+        Catch ex As Exception
+        End Try
+        Return ""
+    End Function
+
+    ''' <summary>
+    ''' The address the DNS on the internet gives, "" without internet.
+    ''' </summary>
+    Public Function WebDNS(ByVal strHostName As String) As String
+        If Not cThisApp.InternetAvailable Then Return ""
+        Return IPDNS(strHostName)
+    End Function
+
+    ''' <summary>
+    ''' Appends "ip host" to the hosts file when the host is not in it yet.
+    ''' </summary>
+    Public Sub Add_EtcHostRecord(ByVal strIP As String, ByVal strHostName As String)
+        If IPEtcHost(strHostName) <> "" Then Exit Sub
+        Try
+            File.AppendAllText(HostsFile(), strIP & vbTab & strHostName & vbCrLf)
+        Catch ex As Exception
+            Logger("I", "hosts " & ex.Message)
+        End Try
+    End Sub
 
     Public Function ChkHostname(ByVal strHostName As String, ByVal strIPCheck As String) As Boolean
         Dim strTemp As String

@@ -34,6 +34,7 @@ Module Mod_Defaults
     Public Const C_PH3J_DOWNLOAD_BETA_URL As String = "https://dws.example/downloads/ph3j_beta_sw/"
     Public Const C_DWS_USAGE_WEBSITE_URL As String = "https://home.example/logger/dwc_usage.php"
     Public Const C_DWS_YOUTUBE_CHANNEL As String = "https://www.youtube.com/channel/YOUR_CHANNEL_ID/videos"
+    Public Const C_DWS_SYNC_URL As String = "https://sync.example/scripts/"
 
     'Others
     Public Const C_DWS_SYNCED_FOLDER As String = "SyncedFolder"
@@ -170,6 +171,7 @@ Module Mod_Defaults
         Public DWS_CHECK_ITEMFILE_URL As String
         Public DWS_USAGE_WEBSITE_URL As String
         Public DWS_YOUTUBE_CHANNEL As String
+        Public DWS_SYNC_URL As String
 
         ' Various
         Public DWC_OLD_TMP_FILES_RETENTION_DAYS As String
@@ -293,6 +295,7 @@ Module Mod_Defaults
             .PH3J_DOWNLOAD_BETA_URL = Get_default("PH3J_DOWNLOAD_BETA_URL", C_PH3J_DOWNLOAD_BETA_URL)
             .DWS_USAGE_WEBSITE_URL = Get_default("DWS_USAGE_WEBSITE_URL", C_DWS_USAGE_WEBSITE_URL)
             .DWS_YOUTUBE_CHANNEL = Get_default("DWS_YOUTUBE_CHANNEL", C_DWS_YOUTUBE_CHANNEL)
+            .DWS_SYNC_URL = Get_default("DWS_SYNC_URL", C_DWS_SYNC_URL)
 
             ' Held as text "30". Convert it before doing date arithmetic.
             .DWC_OLD_TMP_FILES_RETENTION_DAYS = Get_default("DWC_OLD_TMP_FILES_RETENTION_DAYS", C_DWC_OLD_TMP_FILES_RETENTION_DAYS)
@@ -364,11 +367,14 @@ Module Mod_Defaults
     End Sub
 
     ''' <summary>
-    ''' As shown, the result is always defaultValue, whatever the key.
+    ''' A value named key under the DWS registry key overrides the default, e.g. DWS_URL to point the
+    ''' program at another server.
     ''' </summary>
     Public Function Get_default(key As String, defaultValue As String) As String
 
-        If key = "" Then
+        Dim setting As String = CStr(My.Computer.Registry.GetValue(C_DWS_REGISTRY_KEY, key, Nothing))
+        If setting <> "" Then
+            Return setting
         End If
 
         Return defaultValue

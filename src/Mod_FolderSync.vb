@@ -73,7 +73,7 @@ Module Mod_FolderSync
     Sub Init()
         ResetFolderLists()
         SyncFolder.FolderName = strDWS_Root & Path.DirectorySeparatorChar & "SyncedFolder"
-        SyncFolder.Url = "https://sync.example/scripts/"
+        SyncFolder.Url = AppDefaults.DWS_SYNC_URL
         ' Lowercased once here and passed in every server query.
         SyncFolder.Organization = WinlinkConfig.Sitedata.Organization.ToLower()
         CheckSyncFolderExists(SyncFolder.FolderName)

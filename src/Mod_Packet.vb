@@ -77,4 +77,54 @@ Module Mod_Packet
         Return RetVal
     End Function
 
+    ''' <summary>
+    ''' The port itself when no program listens on it, else the next free TCP port upwards.
+    ''' </summary>
+    Public Function ScanPort(port As String) As String
+        Dim Listeners() As System.Net.IPEndPoint = System.Net.NetworkInformation.IPGlobalProperties.GetIPGlobalProperties().GetActiveTcpListeners()
+        Dim PortNumber As Integer = CInt(port)
+        Do While Listeners.Any(Function(l) l.Port = PortNumber)
+            PortNumber += 1
+        Loop
+        Return CStr(PortNumber)
+    End Function
+
+    ''' <summary>
+    ''' A free port from port upwards that is not in Taken yet; it is added to Taken.
+    ''' </summary>
+    Private Function ScanFreePort(port As String, Taken As List(Of String)) As String
+        Dim FreePort As String = ScanPort(port)
+        Do While Taken.Contains(FreePort)
+            FreePort = ScanPort(CStr(CInt(FreePort) + 1))
+        Loop
+        Taken.Add(FreePort)
+        Return FreePort
+    End Function
+
+    Private Sub ScanStationPorts(ByRef Station As StationStruct, Taken As List(Of String))
+        With Station
+            .PH3J_RXTXPort = ScanFreePort(.PH3J_RXTXPort, Taken)
+            .PH3J_MonRXPort = ScanFreePort(.PH3J_MonRXPort, Taken)
+            .PH3J_MonTXPort = ScanFreePort(.PH3J_MonTXPort, Taken)
+            .PH3J_TXPort = ScanFreePort(.PH3J_TXPort, Taken)
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Gives the four packet agent ports free ports, distinct from each other and from the TNC port.
+    ''' </summary>
+    Public Sub ScanPacketAgentPorts()
+        ScanStationPorts(SingleStation, New List(Of String) From {SingleStation.TNCTCPPort})
+    End Sub
+
+    ''' <summary>
+    ''' As ScanPacketAgentPorts for both agents on this computer; the second agent's ports differ from
+    ''' the first's.
+    ''' </summary>
+    Public Sub ScanPacketAgentPorts_DualMode()
+        Dim Taken As New List(Of String) From {DualRMS_First.TNCTCPPort, DualRMS_Second.TNCTCPPort}
+        ScanStationPorts(DualRMS_First, Taken)
+        ScanStationPorts(DualRMS_Second, Taken)
+    End Sub
+
 End Module

@@ -18,6 +18,18 @@ Module Mod_SerialPort
     End Sub
 
     ''' <summary>
+    ''' Fills ComPortList with the serial ports of this computer; Nothing when there is none.
+    ''' </summary>
+    Public Sub GetCommPortList()
+        ComPortList = Nothing
+        For Each PortName As String In System.IO.Ports.SerialPort.GetPortNames()
+            If ComPortList Is Nothing Then ReDim ComPortList(0) Else ReDim Preserve ComPortList(UBound(ComPortList) + 1)
+            ComPortList(UBound(ComPortList)).ComPort = PortName
+            ComPortList(UBound(ComPortList)).Description = "Serial Port"
+        Next
+    End Sub
+
+    ''' <summary>
     ''' When ComPortList is Nothing, the box is left empty with no selection set. An unmatched
     ''' Comport selects the first port and writes its name back.
     ''' </summary>

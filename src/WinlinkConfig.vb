@@ -42,7 +42,7 @@ Module WinlinkConfig
         Public AllowRemoteAcces As Boolean
         Public PA_LocalHost As String
         Public Default_PA_LocalHost As String
-        Public UseWELDEDEXBetaVersions As Boolean
+        Public UsePH3JBetaVersions As Boolean
         Public UseDWCBeforeStartupScript As Boolean
         Public UseDWCAfterStartupScript As Boolean
         Public UseDWCAfterShutdownScript As Boolean
@@ -52,9 +52,9 @@ Module WinlinkConfig
         Public RmsExpress As String
         Public RmsPacket As String
         Public RmsRelay As String
-        Public WeldeDexPacketAgent As String
-        Public WeldeDexPacketMonitor As String
-        Public WeldeDexPacketDigipeater As String
+        Public Ph3JPacketAgent As String
+        Public Ph3JPacketMonitor As String
+        Public Ph3JPacketDigipeater As String
         Public Aprsis32 As String
         Public VARAFM As String
         Public VARAHF As String
@@ -64,9 +64,9 @@ Module WinlinkConfig
         Public ExeRmsExpress As String
         Public ExeRmsPacket As String
         Public ExeRmsRelay As String
-        Public ExeWeldeDexPacketAgent As String
-        Public ExeWeldeDexPacketMonitor As String
-        Public ExeWeldeDexPacketDigipeater As String
+        Public ExePh3JPacketAgent As String
+        Public ExePh3JPacketMonitor As String
+        Public ExePh3JPacketDigipeater As String
         Public ExeAprsis32 As String
         Public ExeVARAFM As String
         Public ExeVARAHF As String
@@ -76,9 +76,9 @@ Module WinlinkConfig
         Public ProcRmsExpress As String
         Public ProcRmsPacket As String
         Public ProcRmsRelay As String
-        Public ProcWeldeDexPacketAgent As String
-        Public ProcWeldeDexPacketMonitor As String
-        Public ProcWeldeDexPacketDigipeater As String
+        Public ProcPh3JPacketAgent As String
+        Public ProcPh3JPacketMonitor As String
+        Public ProcPh3JPacketDigipeater As String
         Public ProcAprsis32 As String
         Public ProcVARAFM As String
         Public ProcVARAHF As String
@@ -88,9 +88,9 @@ Module WinlinkConfig
         Public IniRmsExpress As String
         Public IniRmsPacket As String
         Public IniRmsRelay As String
-        Public IniWeldeDexPacketAgent As String
-        Public IniWeldeDexPacketMonitor As String
-        Public IniWeldeDexPacketDigipeater As String
+        Public IniPh3JPacketAgent As String
+        Public IniPh3JPacketMonitor As String
+        Public IniPh3JPacketDigipeater As String
         Public XmlAprsis32 As String
         Public IniVARAFM As String
         Public IniVARAHF As String
@@ -418,15 +418,15 @@ Module WinlinkConfig
 
         strIPaddress = GetPA_IPaddress()
         UpdateIni(strIniSection, "HostRXTX", strIPaddress)
-        UpdateIni(strIniSection, "PortRXTX", settings.WELDEDEX_RXTXPort)
+        UpdateIni(strIniSection, "PortRXTX", settings.PH3J_RXTXPort)
 
         UpdateIni(strIniSection, "HostMonRX", strIPaddress)
-        UpdateIni(strIniSection, "PortMonRX", settings.WELDEDEX_MonRXPort)
+        UpdateIni(strIniSection, "PortMonRX", settings.PH3J_MonRXPort)
         UpdateIni(strIniSection, "HostMonTX", strIPaddress)
-        UpdateIni(strIniSection, "PortMonTX", settings.WELDEDEX_MonTXPort)
+        UpdateIni(strIniSection, "PortMonTX", settings.PH3J_MonTXPort)
 
         UpdateIni(strIniSection, "HostTX", strIPaddress)
-        UpdateIni(strIniSection, "PortTX", settings.WELDEDEX_TXPort)
+        UpdateIni(strIniSection, "PortTX", settings.PH3J_TXPort)
 
         UpdateIni(strIniSection, "MyCall", settings.Callsign)
 
@@ -541,9 +541,9 @@ Module WinlinkConfig
         UpdateIni("Settings", "BeaconPeriod", "30")
         UpdateIni("Settings", "BeaconEnabled", "1")
         UpdateIni("Settings", "HostMonRX", strIPaddress)
-        UpdateIni("Settings", "PortMonRX", settings.WELDEDEX_MonRXPort)
+        UpdateIni("Settings", "PortMonRX", settings.PH3J_MonRXPort)
         UpdateIni("Settings", "HostTX", strIPaddress)
-        UpdateIni("Settings", "PortTX", settings.WELDEDEX_TXPort)
+        UpdateIni("Settings", "PortTX", settings.PH3J_TXPort)
         UpdateIni("Settings", "Vias", settings.Callsign & "-12," & Packetdata.BeaconDestination)
 
         UpdateIni("Settings", "BeaconText", textBeaconWELDEDEX)
@@ -642,9 +642,9 @@ Module WinlinkConfig
         UpdateIni("Settings", "MyCall", settings.Callsign)
 
         UpdateIni("Settings", "HostMonRX", strIPaddress)
-        UpdateIni("Settings", "PortMonRX", settings.WELDEDEX_MonRXPort)
+        UpdateIni("Settings", "PortMonRX", settings.PH3J_MonRXPort)
         UpdateIni("Settings", "HostMonTX", strIPaddress)
-        UpdateIni("Settings", "PortMonTX", settings.WELDEDEX_MonTXPort)
+        UpdateIni("Settings", "PortMonTX", settings.PH3J_MonTXPort)
 
         TNCModemData(settings.TNCType, settings.TNCTCPHost, settings.TNCTCPPort, settings.RadioBand, settings.Frequency, settings.TNCViaTCP)
 
@@ -717,7 +717,7 @@ Module WinlinkConfig
         UpdateIni("TNC Properties", "Serial Baud Rate", "115200")
         UpdateIni("TNC Properties", "TNC Config File", settings.Winlink_APS_FileName)
         UpdateIni("TNC Properties", "TCP Host", GetPA_IPaddress())
-        UpdateIni("TNC Properties", "TCP Port", settings.WELDEDEX_RXTXPort)
+        UpdateIni("TNC Properties", "TCP Port", settings.PH3J_RXTXPort)
 
         UpdateIni("Site Properties", "ARES Station", "False")
         UpdateIni("Site Properties", "Use AGWPE", "False")
@@ -774,9 +774,9 @@ Module WinlinkConfig
 
     Public Sub ConfigSingleStation()
         With SingleStation
-            .IniFilePath_PktAgent = strDWS_Root & "\WELDEDEX\" & ProgramPaths.IniWeldeDexPacketAgent
-            .IniFilePath_PktDigi = strDWS_Root & "\WELDEDEX\" & ProgramPaths.IniWeldeDexPacketDigipeater
-            .IniFilePath_PktMoni = strDWS_Root & "\WELDEDEX\" & ProgramPaths.IniWeldeDexPacketMonitor
+            .IniFilePath_PktAgent = ProgramPaths.Ph3JPacketAgent & "\" & ProgramPaths.IniPh3JPacketAgent
+            .IniFilePath_PktDigi = ProgramPaths.Ph3JPacketDigipeater & "\" & ProgramPaths.IniPh3JPacketDigipeater
+            .IniFilePath_PktMoni = ProgramPaths.Ph3JPacketMonitor & "\" & ProgramPaths.IniPh3JPacketMonitor
             .IniFilePath_WinlinkExpress = strDWS_Root & "\RMS Express\" & ProgramPaths.IniRmsExpress
             .IniFilePath_RMSRelay = strDWS_Root & "\RMS Relay\" & ProgramPaths.IniRmsRelay
             .IniFilePath_RMSPacket = strDWS_Root & "\RMS PAcket\" & ProgramPaths.IniRmsPacket
@@ -851,9 +851,9 @@ Module WinlinkConfig
 
 
         With DualRMS_First
-            .IniFilePath_PktAgent = strDWS_Root & "\WELDEDEX\" & ProgramPaths.IniWeldeDexPacketAgent
-            .IniFilePath_PktDigi = strDWS_Root & "\WELDEDEX\" & ProgramPaths.IniWeldeDexPacketDigipeater
-            .IniFilePath_PktMoni = strDWS_Root & "\WELDEDEX\" & ProgramPaths.IniWeldeDexPacketMonitor
+            .IniFilePath_PktAgent = ProgramPaths.Ph3JPacketAgent & "\" & ProgramPaths.IniPh3JPacketAgent
+            .IniFilePath_PktDigi = ProgramPaths.Ph3JPacketDigipeater & "\" & ProgramPaths.IniPh3JPacketDigipeater
+            .IniFilePath_PktMoni = ProgramPaths.Ph3JPacketMonitor & "\" & ProgramPaths.IniPh3JPacketMonitor
             .IniFilePath_RMSRelay = strDWS_Root & "\RMS Relay\" & ProgramPaths.IniRmsRelay
             .IniFilePath_RMSPacket = strDWS_Root & "\RMS PAcket\" & ProgramPaths.IniRmsPacket
             .IniFilePath_APRSIS = ProgramPaths.Aprsis32 & System.IO.Path.DirectorySeparatorChar & ProgramPaths.XmlAprsis32
@@ -872,9 +872,9 @@ Module WinlinkConfig
 
         With DualRMS_Second
             '  Both Dual mode on 1 computer with one Winlink Express + special 2nd RMS packet data
-            .IniFilePath_PktAgent = strDWS_Root & "\2ndRMS\WELDEDEX\2nd_pktagent.ini"
-            .IniFilePath_PktDigi = strDWS_Root & "\2ndRMS\WELDEDEX\2nd_pktdigi.ini"
-            .IniFilePath_PktMoni = strDWS_Root & "\2ndRMS\WELDEDEX\2nd_pktmoni.ini"
+            .IniFilePath_PktAgent = strDWS_Root & "\2ndRMS\PH3J\2nd_pktagent.ini"
+            .IniFilePath_PktDigi = strDWS_Root & "\2ndRMS\PH3J\2nd_pktdigi.ini"
+            .IniFilePath_PktMoni = strDWS_Root & "\2ndRMS\PH3J\2nd_pktmoni.ini"
             .IniFilePath_RMSRelay = ""
             .IniFilePath_RMSPacket = strDWS_Root & "\2ndRMS\RMS PAcket\" & ProgramPaths.IniRmsPacket
             .IniFilePath_APRSIS = strDWS_Root & "\2ndRMS\APRSIS32\APRSIS32.xml"
@@ -1024,7 +1024,7 @@ Module WinlinkConfig
         UpdateIni(strIniSection, "Max Retries", SingleStation.MaxRetries)
         UpdateIni(strIniSection, "TCPHost", GetPA_IPaddress())
 
-        UpdateIni(strIniSection, "TCPPort", Settings.WELDEDEX_RXTXPort)
+        UpdateIni(strIniSection, "TCPPort", Settings.PH3J_RXTXPort)
 
         strIniSection = "Telnet"
         If Sitedata.StartupMode = CModeRmsrelayexpress Then
@@ -1234,7 +1234,7 @@ Module WinlinkConfig
                 For Each Node_TNC As XmlNode In xmlnode.ChildNodes
                     Select Case Node_TNC.Name
                         Case "Device"
-                            str = "@" & GetPA_IPaddress() & ":" & settings.WELDEDEX_MonRXPort
+                            str = "@" & GetPA_IPaddress() & ":" & settings.PH3J_MonRXPort
                             StrLogging &= "  Set (XML) " & Node_TNC.Name & " to " & str & vbCrLf
                             Node_TNC.InnerText = str
                         Case "XmitEnabled"

@@ -23,4 +23,6 @@ Public Enum UpdateStates
     DownloadInstaller
     InstallerDownloaded
     StartInstaller
+    ErrorDuringDownload
+    ErrorDuringInstall
 End Enum

@@ -10,7 +10,7 @@ Module mod_ComputerInfo
 
         ' A missing Release value comes back as Nothing, which converts to 0 and ends in the "No
         ' 4.5 or later" text.
-        Return CheckFor45PlusVersion(My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE" & Path.DirectorySeparatorChar & dotVer, dotVerKey, Nothing))
+        Return CheckFor45PlusVersion(My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\" & dotVer, dotVerKey, Nothing))
     End Function
 
     '   Checking the version using >= enables forward compatibility.

@@ -20,6 +20,21 @@ Module Mod_General
     Public TabLabelBackColor As System.Drawing.Color = System.Drawing.Color.Gold
     Public TabLabelForeColor As System.Drawing.Color = System.Drawing.Color.Black
 
+    Public PH3J_Packet As PH3J_Packet_Struct
+
+    ''' <summary>
+    ''' Packet agent defaults set by Init_SetDefaults.
+    ''' </summary>
+    Public Structure PH3J_Packet_Struct
+        Public Default_PA_RemoteHost As String
+        Public Default_PA_RemotePort As String
+        Public Default_MonRXPort As String
+        Public Default_MonTXPort As String
+        Public Default_RXTXPort As String
+        Public Default_TXPort As String
+        Public Default_TNCTCPPort As String
+    End Structure
+
     Public Structure Packetdata_Struct
         Public MaxFrames As Integer
         Public DefaultMaxFrames As Integer
@@ -317,7 +332,7 @@ Module Mod_General
             If Interactive Then
                 ShowActionSummary(m_Lang.Translate_Text("ITEM0116"), m_Lang.Translate_Text("ITEM0120") & ProgList.Item(i))
             End If
-            Select Case Proc_stop(ProgList.Item(i))
+            Select Case Proc_stop(ProgList.Item(i), True)
                 Case -1
                     stp = stp & ProgList.Item(i) & " ??? " & vbCrLf
                 Case 1
@@ -378,7 +393,7 @@ Module Mod_General
             m_Lang.Translate_menuitem(.LanguageToolStripMenuItem)
             m_Lang.Translate_menuitem(.SwitchBasicModeToolStripMenuItem)
             m_Lang.Translate_menuitem(.UseBetaVersionToolStripMenuItem)
-            m_Lang.Translate_menuitem(.UsePH3JBetaVersionsToolStripMenuItem)
+            m_Lang.Translate_menuitem(.UseWELDEDEXBetaVersionsToolStripMenuItem)
             m_Lang.Translate_menuitem(.InstallReleasedDWCVersionToolStripMenuItem)
             m_Lang.Translate_menuitem(.OrganizationToolStripMenuItem)
             m_Lang.Translate_menuitem(.ToolsToolStripMenuItem)
@@ -398,7 +413,7 @@ Module Mod_General
             m_Lang.Translate_menuitem(.RevisionHistoryToolStripMenuItem)
             m_Lang.Translate_menuitem(.UserManualPDFToolStripMenuItem)
             m_Lang.Translate_menuitem(.YoutubeChannelToolStripMenuItem)
-            m_Lang.Translate_menuitem(.DWSWebsiteToolStripMenuItem)
+            m_Lang.Translate_menuitem(.TELROTIAWebsiteToolStripMenuItem)
             m_Lang.Translate_menuitem(.ProbleemoplossingsinformatieToolStripMenuItem)
 
 
@@ -413,9 +428,9 @@ Module Mod_General
                     m_Lang.Translate_control(.LblTabGeneral)
                     m_Lang.Translate_control(.Tab_StationInfo)
                     m_Lang.Translate_control(.LblTabStationInfo)
-                    m_Lang.Translate_control(.Tab_PH3J_Packet)
-                    m_Lang.Translate_control(.LblTabPH3JPacketInfo)
-                    m_Lang.Translate_control(.LblTabPH3JPacketInfo)
+                    m_Lang.Translate_control(.Tab_WELDEDEX_Packet)
+                    m_Lang.Translate_control(.LblTabWELDEDEXPacketInfo)
+                    m_Lang.Translate_control(.LblTabWELDEDEXPacketInfo)
                     m_Lang.Translate_control(.Tab_ProgramStatus)
                     ' The program status label gets a built summary rather than a translation.
                     .LblTabProgramStatus.Text = ProgramStatusSummary()
@@ -426,9 +441,9 @@ Module Mod_General
                     m_Lang.Translate_control(.LblTabGeneral)
                     m_Lang.Translate_control(.Tab_StationInfo)
                     m_Lang.Translate_control(.LblTabStationInfo)
-                    m_Lang.Translate_control(.Tab_PH3J_Packet)
-                    m_Lang.Translate_control(.LblTabPH3JPacketInfo)
-                    m_Lang.Translate_control(.LblTabPH3JPacketInfo)
+                    m_Lang.Translate_control(.Tab_WELDEDEX_Packet)
+                    m_Lang.Translate_control(.LblTabWELDEDEXPacketInfo)
+                    m_Lang.Translate_control(.LblTabWELDEDEXPacketInfo)
                     m_Lang.Translate_control(.Tab_ProgramStatus)
                     .LblTabProgramStatus.Text = ProgramStatusSummary()
                     m_Lang.Translate_control(.Tab_SyncFolder)
@@ -507,11 +522,11 @@ Module Mod_General
             m_Lang.Translate_control(.BtnConfigSoundInterfaceDualRMSUHFUZ7HO)
             m_Lang.Translate_control(.BtnConfigSoundInterfaceDualRMSUHFVARAFM)
 
-            m_Lang.Translate_control(.ChbPH3J_AllowRemoteAcces)
-            m_Lang.Translate_control(.RdbPH3J_TNCviaCom)
-            m_Lang.Translate_control(.RdbSinglePH3J_TNCViaTcp)
-            m_Lang.Translate_control(.LblPH3J_TNC_Comport)
-            m_Lang.Translate_control(.BtnPH3J_RefreshSerialport)
+            m_Lang.Translate_control(.ChbWELDEDEX_AllowRemoteAcces)
+            m_Lang.Translate_control(.RdbWELDEDEX_TNCviaCom)
+            m_Lang.Translate_control(.RdbSingleWELDEDEX_TNCViaTcp)
+            m_Lang.Translate_control(.LblWELDEDEX_TNC_Comport)
+            m_Lang.Translate_control(.BtnWELDEDEX_RefreshSerialport)
 
             ' Station Info
             m_Lang.Translate_control(.GrbStationInfo_UserLocation)
@@ -1061,7 +1076,7 @@ Module Mod_General
     Public Sub SetMenuOptions()
         With Frm_Main
             .UseBetaVersionToolStripMenuItem.Checked = cThisApp.UpdateBeta
-            .UsePH3JBetaVersionsToolStripMenuItem.Checked = Sitedata.UsePH3JBetaVersions
+            .UseWELDEDEXBetaVersionsToolStripMenuItem.Checked = Sitedata.UsePH3JBetaVersions
             .OnlyErrorsToolStripMenuItem.Checked = blnShowOnlyErrors
         End With
     End Sub
@@ -1145,7 +1160,7 @@ Module Mod_General
                     ' Hide Normal RMS tabs
                     '
                     .TabControl1.TabPages.RemoveByKey("Tab_StationInfo")
-                    .TabControl1.TabPages.RemoveByKey("Tab_PH3J_Packet")
+                    .TabControl1.TabPages.RemoveByKey("Tab_WELDEDEX_Packet")
                     ' hide unused radiobuttons
                     .RdbModeWinlinkExpress.Visible = False
                     .RdbModeWinlinkExpressNP.Visible = False
@@ -1299,6 +1314,14 @@ Module Mod_General
     End Function
 
     ''' <summary>
+    ''' True for a dotted IPv4 address such as "127.0.0.1".
+    ''' </summary>
+    Public Function IsValidIPAddress(ByVal Address As String) As Boolean
+        Dim IP As System.Net.IPAddress = Nothing
+        Return Split(Address, ".").Length = 4 AndAlso System.Net.IPAddress.TryParse(Address, IP)
+    End Function
+
+    ''' <summary>
     ''' Uses the same IPv4 filter as GetIpAddress but joins all addresses with ";", for example
     ''' "a;b" for two addresses; "" when there are none.
     ''' </summary>
@@ -1349,29 +1372,29 @@ Module Mod_General
         FormFilling = True
         With Frm_Main
             If Sitedata.AllowRemoteAcces Then
-                .ChbPH3J_AllowRemoteAcces.Checked = True
-                .CmbPH3J_LocalIPaddresses.Visible = True
-                .LblPH3J_LocalHost.Visible = True
+                .ChbWELDEDEX_AllowRemoteAcces.Checked = True
+                .CmbWELDEDEX_LocalIPaddresses.Visible = True
+                .LblWELDEDEX_LocalHost.Visible = True
             Else
-                .ChbPH3J_AllowRemoteAcces.Checked = False
-                .CmbPH3J_LocalIPaddresses.Visible = False
-                .LblPH3J_LocalHost.Visible = False
+                .ChbWELDEDEX_AllowRemoteAcces.Checked = False
+                .CmbWELDEDEX_LocalIPaddresses.Visible = False
+                .LblWELDEDEX_LocalHost.Visible = False
             End If
             .Fill_LocalIPAddresses(Sitedata.PA_LocalHost)
 
-            Fill_TNCTypes(.CmbPH3J_TNCType, SingleStation.TNCType)
+            Fill_TNCTypes(.CmbWELDEDEX_TNCType, SingleStation.TNCType)
             ' Ports outside 1 to 16 are reset to "1" before the combo is set. FindString returns
             ' -1 when no item starts with the text, which leaves the combo with no selection.
             If CInt(SingleStation.TNCPort) < 1 Or CInt(SingleStation.TNCPort) > 16 Then
                 SingleStation.TNCPort = "1"
             End If
-            .CmbPHJ3J_TNCPortNumber.SelectedIndex = .CmbPHJ3J_TNCPortNumber.FindString(SingleStation.TNCPort)
+            .CmbOBVIFEN_TNCPortNumber.SelectedIndex = .CmbOBVIFEN_TNCPortNumber.FindString(SingleStation.TNCPort)
             If TNCHasMultiplePorts(SingleStation.TNCType) Then
-                .Lbl_PH3J_TNC_Port.Visible = True
-                .CmbPHJ3J_TNCPortNumber.Visible = True
+                .Lbl_WELDEDEX_TNC_Port.Visible = True
+                .CmbOBVIFEN_TNCPortNumber.Visible = True
             Else
-                .Lbl_PH3J_TNC_Port.Visible = False
-                .CmbPHJ3J_TNCPortNumber.Visible = False
+                .Lbl_WELDEDEX_TNC_Port.Visible = False
+                .CmbOBVIFEN_TNCPortNumber.Visible = False
                 ' A single-port TNC always uses port "1".
                 SingleStation.TNCPort = "1"
             End If
@@ -1381,42 +1404,42 @@ Module Mod_General
             ' the virtual-ether address and TNCViaTCP is forced True. This must come before the
             ' block below, which reads TNCViaTCP to choose between the TCP and serial controls.
             If SingleStation.TNCType = AppDefaults.PH3J_TNCTYPE Then
-                .RdbSinglePH3J_TNCViaTcp.Checked = True
-                If .TxtPH3J_TNC_TCPHost.Text = "" Then
-                    .TxtPH3J_TNC_TCPHost.Text = AppDefaults.PH3J_TNCTCPHOST_VIRTUALETHER
-                    .TxtPH3J_TNC_TCPPort.Text = SingleStation.TNCTCPPort
+                .RdbSingleWELDEDEX_TNCViaTcp.Checked = True
+                If .TxtWELDEDEX_TNC_TCPHost.Text = "" Then
+                    .TxtWELDEDEX_TNC_TCPHost.Text = AppDefaults.PH3J_TNCTCPHOST_VIRTUALETHER
+                    .TxtWELDEDEX_TNC_TCPPort.Text = SingleStation.TNCTCPPort
                     ' Force virtual ether to via TCP because no serial port exists
                     SingleStation.TNCViaTCP = True
                 Else
-                    .TxtPH3J_TNC_TCPHost.Text = SingleStation.TNCTCPHost
-                    .TxtPH3J_TNC_TCPPort.Text = SingleStation.TNCTCPPort
+                    .TxtWELDEDEX_TNC_TCPHost.Text = SingleStation.TNCTCPHost
+                    .TxtWELDEDEX_TNC_TCPPort.Text = SingleStation.TNCTCPPort
                 End If
             End If
             ' The TCP and serial control groups are always set as opposites, so only one of them
             ' is editable.
             If SingleStation.TNCViaTCP Then
-                .RdbSinglePH3J_TNCViaTcp.Checked = True
-                .LblPH3J_TNC_Comport.Enabled = False
-                .LblPH3J_TNC_Baudrate.Enabled = False
+                .RdbSingleWELDEDEX_TNCViaTcp.Checked = True
+                .LblWELDEDEX_TNC_Comport.Enabled = False
+                .LblWELDEDEX_TNC_Baudrate.Enabled = False
                 .CmbPH3JTNCSerialPort.Enabled = False
                 .CmbPH3JTNCSerialBaud.Enabled = False
-                .BtnPH3J_RefreshSerialport.Enabled = False
-                .LblPH3J_TNC_TCPHost.Enabled = True
-                .LblPH3J_TNC_TCPPort.Enabled = True
-                .TxtPH3J_TNC_TCPHost.Enabled = True
-                .TxtPH3J_TNC_TCPPort.Enabled = True
+                .BtnWELDEDEX_RefreshSerialport.Enabled = False
+                .LblWELDEDEX_TNC_TCPHost.Enabled = True
+                .LblWELDEDEX_TNC_TCPPort.Enabled = True
+                .TxtWELDEDEX_TNC_TCPHost.Enabled = True
+                .TxtWELDEDEX_TNC_TCPPort.Enabled = True
 
             Else
-                .RdbPH3J_TNCviaCom.Checked = True
-                .LblPH3J_TNC_Comport.Enabled = True
-                .LblPH3J_TNC_Baudrate.Enabled = True
+                .RdbWELDEDEX_TNCviaCom.Checked = True
+                .LblWELDEDEX_TNC_Comport.Enabled = True
+                .LblWELDEDEX_TNC_Baudrate.Enabled = True
                 .CmbPH3JTNCSerialPort.Enabled = True
                 .CmbPH3JTNCSerialBaud.Enabled = True
-                .BtnPH3J_RefreshSerialport.Enabled = True
-                .LblPH3J_TNC_TCPHost.Enabled = False
-                .LblPH3J_TNC_TCPPort.Enabled = False
-                .TxtPH3J_TNC_TCPHost.Enabled = False
-                .TxtPH3J_TNC_TCPPort.Enabled = False
+                .BtnWELDEDEX_RefreshSerialport.Enabled = True
+                .LblWELDEDEX_TNC_TCPHost.Enabled = False
+                .LblWELDEDEX_TNC_TCPPort.Enabled = False
+                .TxtWELDEDEX_TNC_TCPHost.Enabled = False
+                .TxtWELDEDEX_TNC_TCPPort.Enabled = False
             End If
 
         End With
@@ -2804,7 +2827,7 @@ Module Mod_General
                 .LblVHFTNCTCPPort.Enabled = False
                 .TxbVHFTNCTCPPort.Enabled = False
             Else
-                .RdbDualPH3J_VHFViaTCP.Checked = True
+                .RdbDualWELDEDEX_VHFViaTCP.Checked = True
                 .LblVHFComport.Enabled = False
                 .CmbVHFTNCComPort.Enabled = False
                 .LblVHFBaudrate.Enabled = False
@@ -2872,7 +2895,7 @@ Module Mod_General
                 .LblUHFTNCTCPPort.Enabled = False
                 .TxbUHFTNCTCPPort.Enabled = False
             Else
-                .RdbDualPH3J_UHFViaTCP.Checked = True
+                .RdbDualWELDEDEX_UHFViaTCP.Checked = True
                 .LblUHFComport.Enabled = False
                 .CmbUHFTNCComPort.Enabled = False
                 .LblUHFBaudRate.Enabled = False
@@ -2950,7 +2973,7 @@ Module Mod_General
                 .BackColor = TabLabelBackColor
                 .ForeColor = TabLabelForeColor
             End With
-            With .LblTabPH3JPacketInfo
+            With .LblTabWELDEDEXPacketInfo
                 .Top = 0
                 .Left = 0
                 .Margin = New Padding(cntrlMargin, cntrlMargin, cntrlMargin, cntrlMargin)

@@ -39,7 +39,7 @@ Namespace My
                 Try
                     ' Any exception from Ping is handled the same as no reply, so
                     ' InternetAvailable ends up False either way.
-                    If My.Computer.Network.Ping("www.google.com") Then
+                    If My.Computer.Network.Ping(AppDefaults.URL_TEST_INTERNET_CONNECTION) Then
                         cThisApp.InternetAvailable = True
                     Else
                         cThisApp.InternetAvailable = False

@@ -44,5 +44,23 @@ Namespace My.Resources
                 resourceCulture = value
             End Set
         End Property
+
+        '''<summary>
+        '''  Looks up a localized string similar to Foute keuze voor.
+        '''</summary>
+        Friend ReadOnly Property Frm_DWC_Menu_044() As String
+            Get
+                Return ResourceManager.GetString("Frm_DWC_Menu_044", resourceCulture)
+            End Get
+        End Property
+
+        '''<summary>
+        '''  Looks up a localized string similar to Mode : .
+        '''</summary>
+        Friend ReadOnly Property Frm_DWC_Menu_01_054() As String
+            Get
+                Return ResourceManager.GetString("Frm_DWC_Menu_01_054", resourceCulture)
+            End Get
+        End Property
     End Module
 End Namespace

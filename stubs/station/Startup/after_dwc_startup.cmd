@@ -1,0 +1,3 @@
+#!/bin/sh
+# Stand-in station: the after_dwc_startup script a station keeps in Startup; it notes when it ran
+date >> "$(dirname "$0")/after_dwc_startup.log"

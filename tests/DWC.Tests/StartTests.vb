@@ -1,0 +1,30 @@
+Public Class StartTests
+
+    <Fact>
+    Public Sub CheckFileLinesGiveTheirStatus()
+        Station.Prepare("FolderExist;R;C:\DWS\Startup" & vbLf & "FolderExist;A;C:\DWS\NoSuchFolder")
+        Station.CheckEnvironment()
+        Assert.Equal(CInt(CheckStatus.Amber), TheCheckStatus)
+        Assert.Contains("NoSuchFolder", strCheckLogAll)
+    End Sub
+
+    <Fact>
+    Public Sub MainWindowShowsTheSavedProfile()
+        Station.Prepare("FolderExist;A;C:\DWS\Startup")
+        File.WriteAllText(Path.Combine(Station.Root, "Config", "DWC.ini"),
+            "[Settings]" & vbCrLf & "Basic Mode=Normal RMS / Relay" & vbCrLf & "Startup Mode=RMSRelay" & vbCrLf &
+            "[Profiles]" & vbCrLf & "DefaultProfile=Field" & vbCrLf & "ProfileList=Default,Field" & vbCrLf &
+            "[Field_Profile]" & vbCrLf & "Callsign=PA1ABC" & vbCrLf & "Locator=JO22AB" & vbCrLf & "Team=Team Noord" & vbCrLf)
+        Station.CheckEnvironment()
+        Dim Main As Frm_Main = DWC.My.MyProject.Forms.Frm_Main
+        Main.Laad_FrmMain()
+        Assert.Equal("PA1ABC", Main.TxtCallsign.Text)
+        Assert.Equal("Team Noord", Main.TxbSingleTeam.Text)
+        Assert.Equal("Field", Main.CmbProfiles.Text)
+        Assert.EndsWith(", PA1ABC", Main.Text)
+        Assert.True(Main.RdbModePacketRelay.Checked)
+        Assert.False(Main.TabControl1.TabPages.Contains(Main.Tab_VHF_RMS))
+        Assert.NotEqual("", Main.BtnStartStop.Text)
+        Main.Hide()
+    End Sub
+End Class
