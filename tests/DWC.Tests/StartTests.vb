@@ -28,3 +28,25 @@ Public Class StartTests
         Main.Hide()
     End Sub
 End Class
+
+Public Class CheckFileTests
+
+    <Fact>
+    Public Sub CommentsAreSkippedAndShortLinesAreRed()
+        Station.Prepare("# only a comment" & vbLf & "FolderExist;A;C:\DWS\Startup")
+        Station.CheckEnvironment()
+        Assert.Equal(CInt(CheckStatus.Green), TheCheckStatus)
+
+        Station.Prepare("FolderExist;A" & vbLf & "FolderExist;A;C:\DWS\Startup")
+        Station.CheckEnvironment()
+        Assert.Equal(CInt(CheckStatus.Red), TheCheckStatus)
+        Assert.Contains("Got 2 items, expected at least 3 at line :1", strCheckLogAll)
+    End Sub
+
+    <Fact>
+    Public Sub ARedLineSetsStatusRed()
+        Station.Prepare("FolderExist;R;C:\DWS\NoSuchFolder" & vbLf & "FolderExist;A;C:\DWS\Startup")
+        Station.CheckEnvironment()
+        Assert.Equal(CInt(CheckStatus.Red), TheCheckStatus)
+    End Sub
+End Class
