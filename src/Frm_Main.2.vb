@@ -374,7 +374,7 @@ Partial Public Class Frm_Main
         WinlinkConfig.Sitedata.RmsRelayOperatingMode = "1"
     End Sub
 
-    Private Sub TxbLocMHLocator_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxbLocMHLocator.KeyPress
+    Private Sub TxbLocMHLocator_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxbLocMHLocator.KeyPress, TxtLocator.KeyPress
 
         UserInteraction()
 
@@ -699,6 +699,184 @@ Partial Public Class Frm_Main
                 e.SuppressKeyPress = True
         End Select
 
+    End Sub
+
+    Private Sub TxtCallsign_TextChanged(sender As Object, e As EventArgs) Handles TxtCallsign.TextChanged
+        If FormFilling Then Exit Sub
+
+        UserInteraction()
+        SingleStation.Callsign = TxtCallsign.Text
+
+        SetMainWindowTitle()
+    End Sub
+
+    Private Sub TxtWinlinkPW_TextChanged(sender As Object, e As EventArgs) Handles TxtWinlinkPW.TextChanged
+        If FormFilling Then Exit Sub
+
+        UserInteraction()
+        SingleStation.WinlinkPassword = TxtWinlinkPW.Text
+    End Sub
+
+    Private Sub CkbShowPasswords_CheckedChanged(sender As Object, e As EventArgs) Handles CkbShowPasswords.CheckedChanged
+        If CkbShowPasswords.Checked Then
+            TxtWinlinkPW.PasswordChar = ""
+        Else
+            TxtWinlinkPW.PasswordChar = "*"
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The single station's locator box, with the same rules as TxbLocMHLocator_TextChanged.
+    ''' </summary>
+    Private Sub TxtLocator_TextChanged(sender As Object, e As EventArgs) Handles TxtLocator.TextChanged
+        If FormFilling Then Exit Sub
+
+        UserInteraction()
+
+        Dim dlatitude As Double = 0
+        Dim dlongitude As Double = 0
+        Dim mhLen As Integer = TxtLocator.Text.Length
+
+        If mhLen < 6 Or mhLen = 7 Or mhLen = 9 Then
+            TxtLocator.BackColor = Color.Pink
+        End If
+
+        If mhLen = 6 Or mhLen = 8 Or mhLen = 10 Then
+            Sitedata.Locator = TxtLocator.Text
+            TxtLocator.BackColor = Color.LightGreen
+            TxtLattitude.BackColor = Color.White
+            TxtLongitude.BackColor = Color.White
+            FormFilling = True
+            Sitedata.LocationUseMh = True
+            MH2latlon(Sitedata.Locator, dlatitude, dlongitude)
+            Sitedata.Latitude = dlatitude
+            Sitedata.Longitude = dlongitude
+            TxtLattitude.Text = DoubleToString(dlatitude)
+            TxtLongitude.Text = DoubleToString(dlongitude)
+            FormFilling = False
+        End If
+    End Sub
+
+    Private Sub TxbSingleLocation_TextChanged(sender As Object, e As EventArgs) Handles TxbSingleLocation.TextChanged
+        If FormFilling Then Exit Sub
+
+        UserInteraction()
+        Sitedata.Location = TxbSingleLocation.Text
+    End Sub
+
+    Private Sub CmbPacketLength_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CmbPacketLength.SelectedIndexChanged
+        If FormFilling Then Exit Sub
+
+        UserInteraction()
+        SingleStation.PacketLength = CmbPacketLength.Text
+    End Sub
+
+    Private Sub NudMaxFrames_ValueChanged(sender As Object, e As EventArgs) Handles NudMaxFrames.ValueChanged
+        If FormFilling Then Exit Sub
+
+        UserInteraction()
+        SingleStation.MaxFrames = NudMaxFrames.Value
+    End Sub
+
+    Private Sub NudMaxRetries_ValueChanged(sender As Object, e As EventArgs) Handles NudMaxRetries.ValueChanged
+        If FormFilling Then Exit Sub
+
+        UserInteraction()
+        SingleStation.MaxRetries = NudMaxRetries.Value
+    End Sub
+
+    Private Sub NudMaxStreams_ValueChanged(sender As Object, e As EventArgs) Handles NudMaxStreams.ValueChanged
+        If FormFilling Then Exit Sub
+
+        UserInteraction()
+        SingleStation.MaxStreams = NudMaxStreams.Value
+    End Sub
+
+    Private Sub BtnWELDEDEX_RefreshSerialport_Click(sender As Object, e As EventArgs) Handles BtnWELDEDEX_RefreshSerialport.Click
+        GetCommPortList()
+        FormFilling = True
+        FillComPorts(CmbPH3JTNCSerialPort, SingleStation.TNCComPort)
+        FormFilling = False
+    End Sub
+
+    Private Sub CmbPH3JTNCSerialPort_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CmbPH3JTNCSerialPort.SelectedIndexChanged
+        If FormFilling Then Exit Sub
+
+        UserInteraction()
+        ' The port name is the text before the first space, as on the VHF side.
+        SingleStation.TNCComPort = Mid(CmbPH3JTNCSerialPort.Text, 1, InStr(CmbPH3JTNCSerialPort.Text, " ") - 1)
+    End Sub
+
+    Private Sub CmbPH3JTNCSerialBaud_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CmbPH3JTNCSerialBaud.SelectedIndexChanged
+        If FormFilling Then Exit Sub
+
+        UserInteraction()
+        SingleStation.TNCComBaud = CmbPH3JTNCSerialBaud.Text
+    End Sub
+
+    Private Sub RbtOpModeRadioOnlyLocalMessageHub_CheckedChanged(sender As Object, e As EventArgs) Handles RbtOpModeRadioOnlyLocalMessageHub.CheckedChanged
+        If FormFilling Then Exit Sub
+        UserInteraction()
+        WinlinkConfig.Sitedata.RmsRelayOperatingMode = "2"
+    End Sub
+
+    Private Sub RbtOpModeOnlyRadioForwardingNoCMS_CheckedChanged(sender As Object, e As EventArgs) Handles RbtOpModeOnlyRadioForwardingNoCMS.CheckedChanged
+        If FormFilling Then Exit Sub
+        UserInteraction()
+        WinlinkConfig.Sitedata.RmsRelayOperatingMode = "4"
+    End Sub
+
+    Private Sub RbtOpModeHoldForInternetStoreMessages_CheckedChanged(sender As Object, e As EventArgs) Handles RbtOpModeHoldForInternetStoreMessages.CheckedChanged
+        If FormFilling Then Exit Sub
+        UserInteraction()
+        WinlinkConfig.Sitedata.RmsRelayOperatingMode = "3"
+    End Sub
+
+    Private Sub RdbModePacket_CheckedChanged(sender As Object, e As EventArgs) Handles RdbModePacket.CheckedChanged
+        SetStartupMode("RMSPacket")
+    End Sub
+    Private Sub RdbModePacketRelay_CheckedChanged(sender As Object, e As EventArgs) Handles RdbModePacketRelay.CheckedChanged
+        SetStartupMode("RMSRelay")
+    End Sub
+    Private Sub RdbModeRelayExpress_CheckedChanged(sender As Object, e As EventArgs) Handles RdbModeRelayExpress.CheckedChanged
+        SetStartupMode("RMSRelayExpress")
+    End Sub
+
+    ''' <summary>
+    ''' Records the visit of a tab page by its place: the first four pages of a single station mode
+    ''' and the first five of dual mode are the ones CheckForValidData asks for.
+    ''' </summary>
+    Private Sub TabControl1_Selected(sender As Object, e As TabControlEventArgs) Handles TabControl1.Selected
+        If FormFilling Then Exit Sub
+        Select Case e.TabPageIndex
+            Case 0
+                TabsVisited.Tab0 = True
+            Case 1
+                TabsVisited.Tab1 = True
+            Case 2
+                TabsVisited.Tab2 = True
+            Case 3
+                TabsVisited.Tab3 = True
+            Case 4
+                TabsVisited.Tab4 = True
+        End Select
+    End Sub
+
+    Private Sub BtnDeleteProfile_Click(sender As Object, e As EventArgs) Handles BtnDeleteProfile.Click
+        Dim ProfileList As New List(Of String)(Split(StrProfileList, ","))
+        ' The last profile can not be deleted.
+        If ProfileList.Count < 2 Then Exit Sub
+        IniDeleteSection(StrProfileDefault)
+        ProfileList.Remove(StrProfileDefault)
+        StrProfileList = Join(ProfileList.ToArray(), ",")
+        StrProfileDefault = ProfileList(0)
+        IniWriteSettings()
+        Toolstripstatus_profile()
+        IniReadSiteData()
+        IniReadSingleStation()
+        Fill_StationInfo_Tab()
+        Fill_PH3JPacketTab()
+        SetMainWindowTitle()
     End Sub
 
 End Class

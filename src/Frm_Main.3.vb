@@ -537,6 +537,49 @@ Partial Public Class Frm_Main
 
     End Sub
 
+    Private Sub SaveSettingsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SaveSettingsToolStripMenuItem.Click
+        Save_Settings()
+        ResetUserInteraction()
+    End Sub
+
+    ''' <summary>
+    ''' Frm_CheckEnv, the application's main form, is only hidden, so DWC ends here; changes are
+    ''' saved first.
+    ''' </summary>
+    Private Sub ExitToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExitToolStripMenuItem.Click
+        If UserInteractionOccurred Then Save_Settings()
+        End
+    End Sub
+
+    Private Sub OnlyErrorsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles OnlyErrorsToolStripMenuItem.Click
+        blnShowOnlyErrors = Not blnShowOnlyErrors
+        OnlyErrorsToolStripMenuItem.Checked = blnShowOnlyErrors
+    End Sub
+
+    ''' <summary>
+    ''' The start-up script is written again with or without its debug window.
+    ''' </summary>
+    Private Sub DebugStartupScriptToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DebugStartupScriptToolStripMenuItem.Click
+        cThisApp.Debug = Not cThisApp.Debug
+        DebugStartupScriptToolStripMenuItem.Checked = cThisApp.Debug
+        CreateScript()
+    End Sub
+
+    Private Sub ProbleemoplossingsinformatieToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ProbleemoplossingsinformatieToolStripMenuItem.Click
+        Dim info As String = ProblemSolvingInformation()
+        CopyToClipboard(info)
+        MsgBox(info, MsgBoxStyle.Information, cThisApp.Title)
+    End Sub
+
+    Private Sub AboutToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AboutToolStripMenuItem.Click
+        MsgBox(cThisApp.Title & vbCrLf & "Build date " & cThisApp.BuildDate & vbCrLf & cThisApp.Company & ", " & cThisApp.SupportTeam & vbCrLf &
+               Get_DWSVersion() & vbCrLf & vbCrLf & m_Lang.Translators, MsgBoxStyle.Information, cThisApp.Title)
+    End Sub
+
+    Private Sub UserManualPDFToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles UserManualPDFToolStripMenuItem.Click
+        Mod_Tutorial.Start()
+    End Sub
+
     <System.Diagnostics.DebuggerNonUserCode()>
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         ' Finally makes sure the base form is disposed even if disposing the components throws.

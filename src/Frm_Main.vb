@@ -399,7 +399,7 @@ Partial Public Class Frm_Main
     ''' Callsigns accept only A–Z, 0–9 and backspace. Lower-case letters are upper-cased as they are
     ''' typed, and every other key is replaced.
     ''' </summary>
-    Private Sub TxbVHFCallsign_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxbVHFCallsign.KeyPress
+    Private Sub TxbVHFCallsign_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxbVHFCallsign.KeyPress, TxtCallsign.KeyPress
         Select Case e.KeyChar
             Case "A" To "Z"
             Case "a" To "z"
@@ -715,8 +715,10 @@ Partial Public Class Frm_Main
     ''' Undoes a previous Switch_basicmode: all tab pages in designer order and the controls it hides.
     ''' </summary>
     Public Sub RefreshForm()
-        TabControl1.TabPages.Clear()
-        TabControl1.TabPages.AddRange({Tab_General, Tab_StationInfo, Tab_WELDEDEX_Packet, Tab_StationInfoDualRMS, Tab_VHF_RMS, Tab_UHF_RMS, Tab_ProgramStatus, Tab_SyncFolder})
+        Dim Pages() As TabPage = {Tab_General, Tab_StationInfo, Tab_WELDEDEX_Packet, Tab_StationInfoDualRMS, Tab_VHF_RMS, Tab_UHF_RMS, Tab_ProgramStatus, Tab_SyncFolder}
+        For Index As Integer = 0 To UBound(Pages)
+            If Not TabControl1.TabPages.Contains(Pages(Index)) Then TabControl1.TabPages.Insert(Index, Pages(Index))
+        Next
         For Each Ctrl As Control In {RdbModeWinlinkExpress, RdbModeWinlinkExpressNP, RdbModePacket, RdbModePacketRelay, RdbModeRelayExpress, RdbModeDualVHFUHF, NudMaxStreams, LblMaxStreams}
             Ctrl.Visible = True
         Next

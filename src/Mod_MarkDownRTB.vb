@@ -1,28 +1,28 @@
 Imports System.IO
+Imports System.Text
 
 ''' <summary>
 ''' Shows a Markdown-style text file in the tutorial's RichTextBox: "#" header lines, "-" or "*"
-''' bullets and **bold** words; everything else as plain text.
+''' bullets and **bold** words; everything else as plain text. The text is turned into RTF.
 ''' </summary>
 Module Mod_MarkDownRTB
 
     Public Sub LoadTextFile(FileName As String)
-        With Frm_Tutorial.RichTextBox1
-            .Clear()
-            For Each Line As String In File.ReadAllLines(FileName)
-                Dim Header As Boolean = Line.StartsWith("#")
-                Dim Bullet As Boolean = Line.StartsWith("- ") Or Line.StartsWith("* ")
-                If Header Then Line = Line.TrimStart("#"c).Trim()
-                If Bullet Then Line = Line.Substring(2)
-                Dim Parts() As String = Split(Line & vbLf, "**")
-                For i As Integer = 0 To UBound(Parts)
-                    .SelectionStart = .TextLength
-                    .SelectionBullet = Bullet
-                    ' Odd parts stand between a pair of **.
-                    .SelectionFont = If(Header Or i Mod 2 = 1, font_ArialBold, font_Arial)
-                    .SelectedText = Parts(i)
-                Next
+        Dim Rtf As New StringBuilder("{\rtf1\ansi{\fonttbl{\f0 Arial;}}\f0\fs24 ")
+        For Each Line As String In File.ReadAllLines(FileName)
+            Line = String.Concat(Line.Select(Function(c) If(AscW(c) > 127, "\u" & AscW(c) & "?", If("\{}".Contains(c), "\" & c, CStr(c)))))
+            If Line.StartsWith("#") Then
+                Line = "\b " & Line.TrimStart("#"c).Trim() & "\b0 "
+            ElseIf Line.StartsWith("- ") Or Line.StartsWith("* ") Then
+                Line = "\u8226? " & Line.Substring(2)
+            End If
+            ' Odd parts stand between a pair of **.
+            Dim Parts() As String = Split(Line, "**")
+            For i As Integer = 1 To UBound(Parts) Step 2
+                Parts(i) = "\b " & Parts(i) & "\b0 "
             Next
-        End With
+            Rtf.Append(Join(Parts, "") & "\par" & vbCrLf)
+        Next
+        Frm_Tutorial.RichTextBox1.Rtf = Rtf.Append("}").ToString()
     End Sub
 End Module

@@ -1948,6 +1948,7 @@ Module Mod_General
             MyIniFile.WriteBoolean(sectionName, "AllowRemoteAcces", Sitedata.AllowRemoteAcces)
             MyIniFile.WriteBoolean(sectionName, "Trimode", Sitedata.Trimode)
             MyIniFile.WriteString(sectionName, "PA_LocalHost", .PA_LocalHost)
+            MyIniFile.WriteString(sectionName, "RMS Relay Operating Mode", .RmsRelayOperatingMode)
         End With
 
 

@@ -57,7 +57,22 @@ Friend Module Station
         DoCheckAll(False)
     End Sub
 
-    Public Function IniValue(RelativePath As String, Section As String, Key As String) As String
+    Public Const SingleStationIni As String = "[Settings]" & vbCrLf & "Basic Mode=Winlink Express" & vbCrLf & "Startup Mode=WinlinkExpress" & vbCrLf &
+        "[Profiles]" & vbCrLf & "DefaultProfile=Default" & vbCrLf & "ProfileList=Default" & vbCrLf &
+        "[Default_Profile]" & vbCrLf & "Callsign=PA1ABC" & vbCrLf & "WinlinkPassword=geheim" & vbCrLf & "Locator=JO22AB" & vbCrLf
+
+    ''' <summary>
+    ''' Starts DWC as the check window's Continue does, with DWC.ini holding Ini when it is given.
+    ''' </summary>
+    Public Function OpenMainWindow(Optional Ini As String = Nothing) As Frm_Main
+        If Ini IsNot Nothing Then File.WriteAllText(Path.Combine(Root, "Config", "DWC.ini"), Ini)
+        CheckEnvironment()
+        Dim Main As Frm_Main = DWC.My.MyProject.Forms.Frm_Main
+        Main.Laad_FrmMain()
+        Return Main
+    End Function
+
+    Public Function IniValue(Section As String, Key As String, Optional RelativePath As String = "Config/DWC.ini") As String
         Return New IniFile(Path.Combine(Root, RelativePath)).GetString(Section, Key, "")
     End Function
 End Module
