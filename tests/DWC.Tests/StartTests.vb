@@ -22,7 +22,7 @@ Public Class StartTests
         Assert.Equal("Team Noord", Main.TxbSingleTeam.Text)
         Assert.Equal("Field", Main.CmbProfiles.Text)
         Assert.EndsWith(", PA1ABC", Main.Text)
-        Assert.True(Main.RdbModePacketRelay.Checked)
+        Assert.Equal("Mode : RMSRelay", Main.TSLMode.Text)
         Assert.False(Main.TabControl1.TabPages.Contains(Main.Tab_VHF_RMS))
         Assert.NotEqual("", Main.BtnStartStop.Text)
         Main.Hide()

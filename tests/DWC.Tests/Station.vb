@@ -76,3 +76,4 @@ Friend Module Station
         Return New IniFile(Path.Combine(Root, RelativePath)).GetString(Section, Key, "")
     End Function
 End Module
+
