@@ -194,27 +194,7 @@ Public Class Frm_CheckEnv
 
                         ' get new port settings
                         Logger("H", m_Lang.Translate_Text("CLI_Scan_Ports"))
-                        ' Dual mode replaces the UZ7HO and VaraFM command ports of both stations
-                        ' with the value ScanPort returns; single mode replaces only those of
-                        ' SingleStation.
-                        If Sitedata.BasicMode = "Dual RMS / Relay Trimode" Then
-                            'port assignment for dualmode
-                            ScanPacketAgentPorts_DualMode()
-                            '1st 
-                            DualRMS_First.UZ7HO_CommandPort = ScanPort(DualRMS_First.UZ7HO_CommandPort)
-                            DualRMS_First.VaraFM_CommandPort = ScanPort(DualRMS_First.VaraFM_CommandPort)
-
-                            '2nd 
-                            DualRMS_Second.UZ7HO_CommandPort = ScanPort(DualRMS_Second.UZ7HO_CommandPort)
-                            DualRMS_Second.VaraFM_CommandPort = ScanPort(DualRMS_Second.VaraFM_CommandPort)
-
-                        Else
-                            ScanPacketAgentPorts()
-
-                            ' we now wil read ports in use and assign them to the device
-                            SingleStation.UZ7HO_CommandPort = ScanPort(SingleStation.UZ7HO_CommandPort)
-                            SingleStation.VaraFM_CommandPort = ScanPort(SingleStation.VaraFM_CommandPort)
-                        End If
+                        ScanAllPorts()
                         ' Keeps this form in front after the port scan.
                         BringToFront()
                         Logger("G", "OK")

@@ -632,6 +632,33 @@ Partial Public Class Frm_Main
         cThisApp.UpdateBeta = tmpUpdateBeta
     End Sub
 
+    ''' <summary>
+    ''' Stops the station programs when they run. Otherwise it writes their configuration for the
+    ''' chosen mode and starts them through the start-up script, as the command line autorun does.
+    ''' </summary>
+    Private Sub BtnStartStop_Click(sender As Object, e As EventArgs) Handles BtnStartStop.Click
+        Dim reason As String = ""
+        If Scan_programs_running() Then
+            Stop_programs(True)
+        Else
+            Save_Settings()
+            If Not CheckForValidData(reason) Then
+                MsgBox(reason, MsgBoxStyle.Exclamation, cThisApp.Title)
+                Exit Sub
+            End If
+            If Sitedata.BasicMode = "Dual RMS / Relay Trimode" AndAlso Not CheckFor2RMSFolder() Then
+                MsgBox(m_Lang.Translate_Text("CLI_2ndRMS_Folder_Error"), MsgBoxStyle.Exclamation, cThisApp.Title)
+                Exit Sub
+            End If
+            ScanAllPorts()
+            WinlinkConfigFiles()
+            CreateScript()
+            ShowActionSummary(m_Lang.Translate_Text("CLI_Set_All_Config_Files"), StrLoggingFile)
+            Proc_start(strDWS_Root & "\Startup\Start_Winlink_noautostartafterreboot.vbs", strDWS_Root & "\Startup\", "auto")
+        End If
+        Do_translate_button_startstop()
+    End Sub
+
     Private Sub ChbEnableStartupAfterReboot_CheckedChanged(sender As Object, e As EventArgs) Handles ChbEnableStartupAfterReboot.CheckedChanged
 
     End Sub

@@ -50,7 +50,7 @@ Partial Public Class Frm_Main
     Private Sub OpenBackupFolderToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles OpenBackupFolderToolStripMenuItem.Click
 
         Try
-            Process.Start("explorer.exe", cThisApp.BackupFolder)
+            Process.Start("explorer.exe", """" & cThisApp.BackupFolder & """")
         Catch ex As Exception
             MsgBox(m_Lang.Translate_Text("TEXT0051", "", "", "") & vbCrLf & cThisApp.BackupFolder, vbCritical, cThisApp.Title & " , Error")
         End Try
@@ -59,7 +59,7 @@ Partial Public Class Frm_Main
     Private Sub OpenLogsFolderToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles OpenLogsFolderToolStripMenuItem.Click
 
         Try
-            Process.Start("explorer.exe", cThisApp.LogFolder)
+            Process.Start("explorer.exe", """" & cThisApp.LogFolder & """")
         Catch ex As Exception
             MsgBox(m_Lang.Translate_Text("TEXT0050", "", "", "") & vbCrLf & cThisApp.LogFolder, vbCritical, cThisApp.Title & " , Error")
         End Try

@@ -1331,7 +1331,7 @@ Module WinlinkConfig
         ' this code will open the notepad application with Logging file.
         Dim StrProcess As String, StrParameter As String
         StrProcess = "notepad.exe"
-        StrParameter = StrLoggingFile
+        StrParameter = """" & StrLoggingFile & """"
 
         Dim ProcNotepad As New Process()
         ProcNotepad.StartInfo.FileName = StrProcess

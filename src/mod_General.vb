@@ -2260,7 +2260,7 @@ Module Mod_General
                     returnvalue = False
                     reason &= m_Lang.Translate_Text("TEXT0070") & vbCrLf
                 End If
-                If SingleStation.WinlinkPassword = "1234567890" Then
+                If SingleStation.WinlinkPassword = AppDefaults.WINLINK_PASSWORD Then
                     returnvalue = False
                     reason &= m_Lang.Translate_Text("TEXT0071") & vbCrLf
                 End If
@@ -2302,7 +2302,7 @@ Module Mod_General
                         returnvalue = False
                         reason &= m_Lang.Translate_Text("TEXT0070") & " 1st RMS " & vbCrLf
                     End If
-                    If .WinlinkPassword = "1234567890" Then
+                    If .WinlinkPassword = AppDefaults.WINLINK_PASSWORD Then
                         returnvalue = False
                         reason &= m_Lang.Translate_Text("TEXT0071") & vbCrLf
                     End If
@@ -2344,7 +2344,7 @@ Module Mod_General
                         returnvalue = False
                         reason &= m_Lang.Translate_Text("TEXT0070") & " 2nd RMS " & vbCrLf
                     End If
-                    If .WinlinkPassword = "1234567890" Then
+                    If .WinlinkPassword = AppDefaults.WINLINK_PASSWORD Then
                         returnvalue = False
                         reason &= m_Lang.Translate_Text("TEXT0071") & vbCrLf
                     End If

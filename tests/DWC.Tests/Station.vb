@@ -30,17 +30,21 @@ Friend Module Station
         Directory.CreateDirectory(Path.GetDirectoryName(Root))
         Process.Start("cp", "-a """ & Path.Combine(Repo, "stubs", "station") & """ """ & Root & """").WaitForExit()
         File.WriteAllText(Path.Combine(Root, "Config", "dwc_checks_v2_6.txt"), CheckFile)
-        Microsoft.Win32.Registry.SetValue(DWSKey, "InstallPath", Root)
-        Microsoft.Win32.Registry.SetValue(DWSKey, "Version", "2.6.0")
-        For Each Name As String In {"DWS_CHECK_ITEMFILE_URL", "UPDATER_DOWNLOAD", "UPDATER_DOWNLOAD_BETA", "DWS_DOWNLOAD_URL", "PH3J_DOWNLOAD_URL", "PH3J_DOWNLOAD_BETA_URL", "DWS_SYNC_URL", "DWS_USAGE_WEBSITE_URL"}
-            Microsoft.Win32.Registry.SetValue(DWSKey, Name, "http://127.0.0.1:9/")
-        Next
-        Microsoft.Win32.Registry.SetValue(DWSKey, "URL_TEST_INTERNET_CONNECTION", "127.0.0.1")
-        If Settings IsNot Nothing Then
-            For Each Setting In Settings
-                Microsoft.Win32.Registry.SetValue(DWSKey, Setting.Key, Setting.Value)
+        ' Flushed at once, for a DWC process started by the test.
+        Using Key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(DWSKey.Substring(DWSKey.IndexOf("\") + 1))
+            Key.SetValue("InstallPath", Root)
+            Key.SetValue("Version", "2.6.0")
+            For Each Name As String In {"DWS_CHECK_ITEMFILE_URL", "UPDATER_DOWNLOAD", "UPDATER_DOWNLOAD_BETA", "DWS_DOWNLOAD_URL", "PH3J_DOWNLOAD_URL", "PH3J_DOWNLOAD_BETA_URL", "DWS_SYNC_URL", "DWS_USAGE_WEBSITE_URL"}
+                Key.SetValue(Name, "http://127.0.0.1:9/")
             Next
-        End If
+            Key.SetValue("URL_TEST_INTERNET_CONNECTION", "127.0.0.1")
+            If Settings IsNot Nothing Then
+                For Each Setting In Settings
+                    Key.SetValue(Setting.Key, Setting.Value)
+                Next
+            End If
+            Key.Flush()
+        End Using
     End Sub
 
     ''' <summary>
@@ -72,8 +76,37 @@ Friend Module Station
         Return Main
     End Function
 
+    Public Const RelayStationIni As String = "[Settings]" & vbCrLf & "Basic Mode=Normal RMS / Relay" & vbCrLf & "Startup Mode=RMSRelay" & vbCrLf &
+        "[Profiles]" & vbCrLf & "DefaultProfile=Relay" & vbCrLf & "ProfileList=Default,Relay" & vbCrLf &
+        "[Relay_Profile]" & vbCrLf & "Callsign=PA4RLY" & vbCrLf & "WinlinkPassword=geheim" & vbCrLf & "Locator=JO22AB" & vbCrLf & "TNCType=UZ7HO SoundModem" & vbCrLf & "TNC_Via_TCP=True" & vbCrLf &
+        "[DUALRMS_FIRST]" & vbCrLf & "Callsign=PA5VHF" & vbCrLf & "WinlinkPassword=geheim" & vbCrLf & "TNCType=UZ7HO SoundModem" & vbCrLf &
+        "[DUALRMS_SECOND]" & vbCrLf & "Callsign=PA6UHF" & vbCrLf & "WinlinkPassword=geheim" & vbCrLf & "TNCType=UZ7HO SoundModem" & vbCrLf &
+        "[DUALRMS_COMMON]" & vbCrLf & "Locator=JO22AB" & vbCrLf &
+        "[TabsVisited]" & vbCrLf & "Tab0=True" & vbCrLf & "Tab1=True" & vbCrLf & "Tab2=True" & vbCrLf & "Tab3=True" & vbCrLf & "Tab4=True" & vbCrLf
+
     Public Function IniValue(Section As String, Key As String, Optional RelativePath As String = "Config/DWC.ini") As String
         Return New IniFile(Path.Combine(Root, RelativePath)).GetString(Section, Key, "")
     End Function
 End Module
 
+
+''' <summary>
+''' DWC.exe started as its own process on the station, e.g. with a command line.
+''' </summary>
+Friend Module DWCProcess
+    ''' <summary>
+    ''' Runs DWC with Arguments until Done is true or the time is up, then ends it.
+    ''' </summary>
+    Public Function RunUntil(Arguments As String, Done As Func(Of Boolean), Optional Seconds As Integer = 120) As Boolean
+        Dim Start As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DWC.exe") & """ " & Arguments) With {.UseShellExecute = False}
+        Using DWC As Process = Process.Start(Start)
+            Dim Watch As Stopwatch = Stopwatch.StartNew()
+            While Not Done() AndAlso Watch.Elapsed.TotalSeconds < Seconds AndAlso Not DWC.HasExited
+                Threading.Thread.Sleep(250)
+            End While
+            Threading.Thread.Sleep(500)
+            If Not DWC.HasExited Then DWC.Kill()
+        End Using
+        Return Done()
+    End Function
+End Module
