@@ -18,7 +18,7 @@ mkdir -p "$key"
   echo '<values>'
   echo "<value name=\"InstallPath\" type=\"string\">$DWC_RUN/DWS</value>"
   echo '<value name="Version" type="string">2.6.0</value>'
-  server=${DWC_SERVER:-http://127.0.0.1:8787}
+  server=${DWC_SERVER:-http://127.0.0.1:${DWC_PORT:-8787}}
   for s in URL_TEST_INTERNET_CONNECTION=127.0.0.1 DWS_URL=$server/ DWS_REVISION_HISTORY_URL=$server/revisionhistory.html \
       DWS_DOWNLOAD_URL=$server/downloads/ DWS_DOWNLOAD_URL_BETA=$server/downloads/beta DWS_DOWNLOAD_PAGE=$server/download_dws.html \
       DWS_CHECK_ITEMFILE_URL=$server/downloads/dwc_checks_v2_6.txt PH3J_DOWNLOAD_URL=$server/downloads/ph3j_sw/ \

@@ -2,10 +2,6 @@ Imports System.Threading
 
 Public Class ConfigTests
 
-    Private Function WrittenBy(Mode As String) As String
-        Return File.ReadAllText(Directory.GetFiles(Path.Combine(Station.Root, "Config", "Logs"), "DWC_Config_*").Single())
-    End Function
-
     <Fact>
     Public Sub StartButtonConfiguresTheStationAndStartsTheScript()
         Station.Prepare("FolderExist;A;C:\DWS\Startup")
@@ -22,12 +18,9 @@ Public Class ConfigTests
         Assert.Equal("Writing the configuration files", Main.LblModifiedFilesHead.Text)
         Assert.Equal("Start programs", Main.BtnStartStop.Text)
 
-        Dim Opened As String = Path.Combine(Path.GetDirectoryName(Station.Root), "opened.log")
-        Environment.SetEnvironmentVariable("DWC_RUN", Path.GetDirectoryName(Station.Root))
-        Environment.SetEnvironmentVariable("PATH", Path.Combine(Station.Repo, "stubs", "bin") & ":" & Environment.GetEnvironmentVariable("PATH"))
         Main.ShowLastLogfileToolStripMenuItem.PerformClick()
-        Assert.True(SpinWait.SpinUntil(Function() File.Exists(Opened), 5000))
-        Assert.Matches("notepad.exe .*/Config/Logs/DWC_Config_\d+_\d+\.txt", File.ReadAllText(Opened))
+        Assert.True(SpinWait.SpinUntil(Function() Station.Opened() <> "", 5000))
+        Assert.Matches("notepad.exe .*/Config/Logs/DWC_Config_\d+_\d+\.txt", Station.Opened())
     End Sub
 
     <Fact>

@@ -11,6 +11,7 @@ Friend Module Station
 
     Sub New()
         Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", Path.Combine(Path.GetTempPath(), "dwc-tests-registry-" & Process.GetCurrentProcess().Id))
+        Environment.SetEnvironmentVariable("PATH", Path.Combine(Repo, "stubs", "bin") & ":" & Environment.GetEnvironmentVariable("PATH"))
     End Sub
 
     Private Function FindRepo() As String
@@ -28,6 +29,8 @@ Friend Module Station
     Public Sub Prepare(CheckFile As String, Optional Settings As Dictionary(Of String, String) = Nothing)
         Root = Path.Combine(Path.GetTempPath(), "dwc-test-" & Guid.NewGuid().ToString("N"), "DWS")
         Directory.CreateDirectory(Path.GetDirectoryName(Root))
+        ' The stand-ins (notepad.exe, the stand-in program) note what they opened in $DWC_RUN/opened.log.
+        Environment.SetEnvironmentVariable("DWC_RUN", Path.GetDirectoryName(Root))
         Process.Start("cp", "-a """ & Path.Combine(Repo, "stubs", "station") & """ """ & Root & """").WaitForExit()
         File.WriteAllText(Path.Combine(Root, "Config", "dwc_checks_v2_6.txt"), CheckFile)
         ' Flushed at once, for a DWC process started by the test.
@@ -84,6 +87,11 @@ Friend Module Station
         "[DUALRMS_COMMON]" & vbCrLf & "Locator=JO22AB" & vbCrLf &
         "[TabsVisited]" & vbCrLf & "Tab0=True" & vbCrLf & "Tab1=True" & vbCrLf & "Tab2=True" & vbCrLf & "Tab3=True" & vbCrLf & "Tab4=True" & vbCrLf
 
+    Public Function Opened() As String
+        Dim Log As String = Path.Combine(Path.GetDirectoryName(Root), "opened.log")
+        Return If(File.Exists(Log), File.ReadAllText(Log), "")
+    End Function
+
     Public Function IniValue(Section As String, Key As String, Optional RelativePath As String = "Config/DWC.ini") As String
         Return New IniFile(Path.Combine(Root, RelativePath)).GetString(Section, Key, "")
     End Function
@@ -110,3 +118,52 @@ Friend Module DWCProcess
         Return Done()
     End Function
 End Module
+
+''' <summary>
+''' The stand-in web server (stubs/server) serving a temporary folder on a free port of this machine.
+''' </summary>
+Friend Class StandInServer
+    Implements IDisposable
+    Public ReadOnly Www As String = Path.Combine(Path.GetTempPath(), "dwc-www-" & Guid.NewGuid().ToString("N"))
+    Public ReadOnly Url As String
+    Private ReadOnly Server As Process
+
+    Public Sub New()
+        Dim Probe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        Probe.Start()
+        Dim Port As Integer = CType(Probe.LocalEndpoint, Net.IPEndPoint).Port
+        Probe.Stop()
+        Url = "http://127.0.0.1:" & Port
+        Directory.CreateDirectory(Path.Combine(Www, "downloads"))
+        Server = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(Station.Repo, "stubs", "server", "bin", "Debug", "net48", "DWSServer.exe") & """ """ & Www & """ " & Port) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Server.StandardOutput.ReadLine()
+    End Sub
+
+    ''' <summary>
+    ''' Puts Text, or the stand-in program when Text is Nothing, at RelativePath of the served folder.
+    ''' </summary>
+    Public Sub Serve(RelativePath As String, Optional Text As String = Nothing)
+        Dim FileName As String = Path.Combine(Www, RelativePath)
+        Directory.CreateDirectory(Path.GetDirectoryName(FileName))
+        If Text Is Nothing Then
+            File.Copy(Path.Combine(Station.Repo, "stubs", "program", "bin", "Debug", "net48", "StandInProgram.exe"), FileName, True)
+        Else
+            File.WriteAllText(FileName, Text)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The settings that point DWC's addresses at this server.
+    ''' </summary>
+    Public Function Settings() As Dictionary(Of String, String)
+        Return New Dictionary(Of String, String) From {
+            {"DWS_CHECK_ITEMFILE_URL", Url & "/downloads/dwc_checks_v2_6.txt"}, {"UPDATER_DOWNLOAD", Url & "/downloads"},
+            {"UPDATER_DOWNLOAD_BETA", Url & "/downloads/beta"}, {"DWS_DOWNLOAD_URL", Url & "/downloads/"},
+            {"PH3J_DOWNLOAD_URL", Url & "/downloads/ph3j_sw/"}, {"DWS_SYNC_URL", Url & "/scripts/"},
+            {"DWS_USAGE_WEBSITE_URL", Url & "/logger/dwc_usage.php"}}
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Server.Kill()
+    End Sub
+End Class
