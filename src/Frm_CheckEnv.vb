@@ -92,6 +92,8 @@ Public Class Frm_CheckEnv
 
                 ' perform commandline arguments
                 If CommandlineUsed() Then
+                    ' No automatic continue to the main window while the command line runs.
+                    TimerContinueButton.Enabled = False
                     BtnCheckEnvContinue.Visible = False
 
                     Logger("H", m_Lang.Translate_Text("CLI_Present"))

@@ -755,6 +755,9 @@ Partial Public Class Frm_Main
         Next
         MyItem.CheckState = CheckState.Checked
         Do_translate()
+        ' The program list and the synchronized folder summary are built with translated texts.
+        Fill_ProgramInfo_Tab()
+        Fill_SyncFolder_Tab()
     End Sub
 
     ''' <summary>

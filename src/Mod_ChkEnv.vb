@@ -1072,6 +1072,7 @@ Module Mod_ChkEnv
         Select Case TheCheckStatus
             Case 1
                 Frm_CheckEnv.TimerContinueButton.Interval = 1000
+                Frm_CheckEnv.TimerContinueButton.Enabled = True
                 Frm_CheckEnv.BtnCheckEnvContinue.Text = m_Lang.Translate_Text("TEXT0023", "", "", "")
                 Frm_CheckEnv.BtnCheckEnvClipboard.Text = m_Lang.Translate_Text("ITEM1100", "", "", "")
                 Logger("G", m_Lang.Translate_Text("TEXT0024", "", "", ""))
@@ -1079,6 +1080,7 @@ Module Mod_ChkEnv
                 blnEnvironmentCheck = True
             Case 2
                 Frm_CheckEnv.TimerContinueButton.Interval = 1000
+                Frm_CheckEnv.TimerContinueButton.Enabled = True
                 Frm_CheckEnv.BtnCheckEnvContinue.Text = m_Lang.Translate_Text("TEXT0023", "", "", "")
                 Frm_CheckEnv.BtnCheckEnvClipboard.Text = m_Lang.Translate_Text("ITEM1100", "", "", "")
                 Logger("B", m_Lang.Translate_Text("Check env, Beta update available", "", "", ""))

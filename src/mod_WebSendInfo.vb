@@ -22,7 +22,7 @@ Module Mod_WebSendInfo
         Dim strNextRelease As String
         Dim iCounter As Integer
 
-        Wait(3000)
+        Thread.Sleep(3000)
 
         'Default call sign to do not report the version nr
         strCallsign = ""
@@ -79,7 +79,7 @@ Module Mod_WebSendInfo
             strURL = $"{strURL}&new_release={strNextRelease}"
             ' extra_info is appended only when at least one entry is marked Report.
             If strNextRelease = "y" Then strURL = $"{strURL}&extra_info={strExtraInfo}"
-            Wait(5000)
+            Thread.Sleep(5000)
             WebSend(strURL)
         End With
 

@@ -4,4 +4,4 @@
 set -e
 cd "$(dirname "$0")/.."
 dotnet build tests/DWC.Tests -v q -nologo
-xvfb-run -a env MONO_IOMAP=all mono tests/DWC.Tests/bin/Debug/net48/DWC.Tests.exe
+xvfb-run -a env MONO_IOMAP=all mono tests/DWC.Tests/bin/Debug/net48/DWC.Tests.exe "$@"

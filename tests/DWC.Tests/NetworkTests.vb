@@ -43,7 +43,8 @@ Public Class NetworkTests
             Server.Serve("downloads/beta/update.ini", "[Update]" & vbLf & "Version=2.6.1.0" & vbLf & "Installer=Beta_Setup.exe")
             Server.Serve("downloads/DWC_Setup.exe")
             Server.Serve("downloads/beta/Beta_Setup.exe")
-            Station.Prepare("FolderExist;A;C:\DWS\Startup", Server.Settings())
+            Server.Serve("downloads/dwc_checks_v2_6.txt", "FolderExist;A;C:\DWS\Startup")
+            Station.Prepare("", Server.Settings())
             Dim Main As Frm_Main = Station.OpenMainWindow(Station.SingleStationIni)
             Main.InstallReleasedDWCVersionToolStripMenuItem.PerformClick()
             Assert.True(SpinWait.SpinUntil(Function() Station.Opened().Contains("installer.exe"), 10000))
@@ -54,6 +55,7 @@ Public Class NetworkTests
             Assert.Contains("DWC is up to date", strCheckLogAll)
             Assert.True(SpinWait.SpinUntil(Function() Station.Opened().Contains("installer.exe"), 10000))
             Assert.Contains("The DWC beta version is installed", strCheckLogAll)
+            Assert.Contains("status=", Server.UsageReport())
         End Using
     End Sub
 
@@ -108,10 +110,9 @@ Public Class NetworkTests
             Station.Prepare("", Server.Settings())
             Dim Main As Frm_Main = Station.OpenMainWindow(Station.SingleStationIni)
             Main.CheckEnvironmentToolStripMenuItem.PerformClick()
-            Dim Usage As String = Path.Combine(Server.Www, "logger", "usage.log")
-            Assert.True(SpinWait.SpinUntil(Function() File.Exists(Usage) AndAlso File.ReadAllText(Usage).Contains("status="), 20000))
-            Assert.Contains("callsign=PA1ABC", File.ReadAllText(Usage))
-            Assert.Contains("status=A", File.ReadAllText(Usage))
+            Dim Usage As String = Server.UsageReport()
+            Assert.Contains("callsign=PA1ABC", Usage)
+            Assert.Contains("status=A", Usage)
         End Using
     End Sub
 

@@ -1,3 +1,4 @@
+Imports System.Linq
 Imports System.Threading
 Imports Xunit.Runners
 
@@ -6,10 +7,12 @@ Imports Xunit.Runners
 ''' beside the executable and its product name is DWC, as when DWC.exe runs.
 ''' </summary>
 Public Module Runner
-    Public Function Main() As Integer
+    Public Function Main(Args() As String) As Integer
         Dim Failed As Integer = 0
         Dim Done As New ManualResetEvent(False)
         Using Tests As AssemblyRunner = AssemblyRunner.WithoutAppDomain(GetType(Runner).Assembly.Location)
+            ' Arguments pick the tests whose names hold one of them.
+            If Args.Length > 0 Then Tests.TestCaseFilter = Function(t) Args.Any(Function(a) t.DisplayName.Contains(a))
             Tests.OnTestPassed = Sub(t) Console.WriteLine("  passed " & t.TestDisplayName)
             Tests.OnTestFailed = Sub(t)
                                                Failed += 1

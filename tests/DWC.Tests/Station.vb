@@ -105,7 +105,7 @@ Friend Module DWCProcess
     ''' <summary>
     ''' Runs DWC with Arguments until Done is true or the time is up, then ends it.
     ''' </summary>
-    Public Function RunUntil(Arguments As String, Done As Func(Of Boolean), Optional Seconds As Integer = 120) As Boolean
+    Public Function RunUntil(Arguments As String, Done As Func(Of Boolean), Optional Seconds As Integer = 120, Optional ByRef Ended As Boolean = False) As Boolean
         Dim Start As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DWC.exe") & """ " & Arguments) With {.UseShellExecute = False}
         Using DWC As Process = Process.Start(Start)
             Dim Watch As Stopwatch = Stopwatch.StartNew()
@@ -113,7 +113,8 @@ Friend Module DWCProcess
                 Threading.Thread.Sleep(250)
             End While
             Threading.Thread.Sleep(500)
-            If Not DWC.HasExited Then DWC.Kill()
+            Ended = DWC.HasExited
+            If Not Ended Then DWC.Kill()
         End Using
         Return Done()
     End Function
@@ -161,6 +162,16 @@ Friend Class StandInServer
             {"UPDATER_DOWNLOAD_BETA", Url & "/downloads/beta"}, {"DWS_DOWNLOAD_URL", Url & "/downloads/"},
             {"PH3J_DOWNLOAD_URL", Url & "/downloads/ph3j_sw/"}, {"DWS_SYNC_URL", Url & "/scripts/"},
             {"DWS_USAGE_WEBSITE_URL", Url & "/logger/dwc_usage.php"}}
+    End Function
+
+    ''' <summary>
+    ''' Waits for the usage report that Tools > Check environment sends from its own thread; that
+    ''' thread pumps window messages, so it must be done before a test goes on with the windows.
+    ''' </summary>
+    Public Function UsageReport() As String
+        Dim Log As String = Path.Combine(Www, "logger", "usage.log")
+        Threading.SpinWait.SpinUntil(Function() File.Exists(Log) AndAlso File.ReadAllText(Log).Contains("status="), 20000)
+        Return If(File.Exists(Log), File.ReadAllText(Log), "")
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
