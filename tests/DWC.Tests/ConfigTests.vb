@@ -24,6 +24,25 @@ Public Class ConfigTests
     End Sub
 
     <Fact>
+    Public Sub GeneralTabOptionsAreWrittenIntoTheScripts()
+        Station.Prepare("FolderExist;A;C:\DWS\Startup")
+        Dim Main As Frm_Main = Station.OpenMainWindow(Station.SingleStationIni)
+        Main.TabControl1.SelectedTab = Main.Tab_General
+        Main.ChbBeforeStartup.Checked = True
+        Main.ChbAfterStartup.Checked = True
+        Main.ChbEnableStartupAfterReboot.Checked = False
+        Main.GetType().GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main.ChbEnableStartupAfterReboot, {EventArgs.Empty})
+        Dim Startup As String = Path.Combine(Station.Root, "Startup")
+        Assert.Contains("Start after reboot disabled", File.ReadAllText(Path.Combine(Startup, "Start_Winlink.vbs")))
+        Dim Script As String = File.ReadAllText(Path.Combine(Startup, "Start_Winlink_noautostartafterreboot.vbs"))
+        Assert.Contains("before_dwc_startup.cmd", Script)
+        Assert.Contains("after_dwc_startup.cmd", Script)
+        Main.SaveSettingsToolStripMenuItem.PerformClick()
+        Assert.Equal("False", Station.IniValue("Settings", "StartAfterReboot"))
+        Assert.Equal("True", Station.IniValue("Settings", "UseBeforeStartupScript"))
+    End Sub
+
+    <Fact>
     Public Sub StopButtonStopsTheRunningPrograms()
         Station.Prepare("FolderExist;A;C:\DWS\Startup")
         Dim Program As String = Path.Combine(Path.GetDirectoryName(Station.Root), "pktagent")

@@ -97,6 +97,11 @@ Public Class MainWindowTests
         Assert.Equal(Not OnlyErrors, Main.OnlyErrorsToolStripMenuItem.Checked)
         Assert.Equal(Not OnlyErrors, blnShowOnlyErrors)
 
+        Main.UseWELDEDEXBetaVersionsToolStripMenuItem.PerformClick()
+        Assert.True(Sitedata.UsePH3JBetaVersions)
+        Main.SaveSettingsToolStripMenuItem.PerformClick()
+        Assert.Equal("True", Station.IniValue("Settings", "PH3J_UpdateBeta"))
+
         Main.DebugStartupScriptToolStripMenuItem.PerformClick()
         Assert.Contains("' Exit Sub", File.ReadAllText(Path.Combine(Station.Root, "Startup", "Start_Winlink_noautostartafterreboot.vbs")))
         Main.DebugStartupScriptToolStripMenuItem.PerformClick()
