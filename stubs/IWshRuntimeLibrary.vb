@@ -21,6 +21,8 @@ Namespace IWshRuntimeLibrary
         Public IconLocation As String = ""
 
         Public Sub Save()
+            ' The desktop folder is always there on Windows.
+            Directory.CreateDirectory(Path.GetDirectoryName(FullName))
             Using Link As New BinaryWriter(File.Create(FullName), Encoding.Unicode)
                 Link.Write(&H4C)                                          ' header size
                 Link.Write(New Guid("00021401-0000-0000-C000-000000000046").ToByteArray())
