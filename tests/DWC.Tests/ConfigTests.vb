@@ -31,7 +31,7 @@ Public Class ConfigTests
         Main.ChbBeforeStartup.Checked = True
         Main.ChbAfterStartup.Checked = True
         Main.ChbEnableStartupAfterReboot.Checked = False
-        Main.GetType().GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main.ChbEnableStartupAfterReboot, {EventArgs.Empty})
+        Fire(Main.ChbEnableStartupAfterReboot, "OnClick", EventArgs.Empty)
         Dim Startup As String = Path.Combine(Station.Root, "Startup")
         Assert.Contains("Start after reboot disabled", File.ReadAllText(Path.Combine(Startup, "Start_Winlink.vbs")))
         Dim Script As String = File.ReadAllText(Path.Combine(Startup, "Start_Winlink_noautostartafterreboot.vbs"))

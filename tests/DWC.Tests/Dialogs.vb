@@ -1,7 +1,8 @@
 Imports System.Reflection
 
 ''' <summary>
-''' Answers the message boxes DWC shows while an action runs, so a test can read their texts.
+''' Answers the message boxes DWC shows while an action runs, so a test can read their texts, and
+''' raises events of DWC's controls.
 ''' </summary>
 Friend Module Dialogs
     Public Function Shown(Action As Action, Optional Answer As DialogResult = DialogResult.OK) As List(Of String)
@@ -21,4 +22,11 @@ Friend Module Dialogs
         End Try
         Return Texts
     End Function
+
+    ''' <summary>
+    ''' Raises a control's event the way Windows Forms does, through its protected On... method.
+    ''' </summary>
+    Public Sub Fire(Target As Object, Method As String, Args As EventArgs)
+        Target.GetType().GetMethod(Method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Target, {Args})
+    End Sub
 End Module

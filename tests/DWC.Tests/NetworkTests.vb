@@ -1,16 +1,8 @@
 Imports System.Threading
-Imports System.Reflection
 
 Public Class NetworkTests
     Private Const ServedChecks As String = "FolderExist;A;C:\DWS\Startup" & vbLf & "Program;A;C:\DWS\PH3J\pktagent.exe;1.2.0.0;updatezip;wo;N/A;ph3j" & vbLf &
         "Program;A;C:\DWS\VARA FM\VARAFM.exe;1.2.0.0;update;wo;N/A;vara"
-
-    ''' <summary>
-    ''' Raises a control's event the way Windows Forms does, through its protected On... method.
-    ''' </summary>
-    Private Sub Fire(Target As Object, Method As String, Args As EventArgs)
-        Target.GetType().GetMethod(Method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Target, {Args})
-    End Sub
 
     <Fact>
     Public Sub CheckFileIsDownloadedAndTheLocalCopyServesWhenTheServerFails()

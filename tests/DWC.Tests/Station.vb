@@ -103,7 +103,8 @@ End Module
 ''' </summary>
 Friend Module DWCProcess
     ''' <summary>
-    ''' Runs DWC with Arguments until Done is true or the time is up, then ends it.
+    ''' Runs DWC with Arguments until Done is true, DWC ends by itself (Ended) or the time is up;
+    ''' then it is ended.
     ''' </summary>
     Public Function RunUntil(Arguments As String, Done As Func(Of Boolean), Optional Seconds As Integer = 120, Optional ByRef Ended As Boolean = False) As Boolean
         Dim Start As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DWC.exe") & """ " & Arguments) With {.UseShellExecute = False}

@@ -1,11 +1,6 @@
-Imports System.Reflection
 Imports System.Threading
 
 Public Class ToolsTests
-
-    Private Sub Fire(Target As Object, Method As String, Args As EventArgs)
-        Target.GetType().GetMethod(Method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Target, {Args})
-    End Sub
 
     <Fact>
     Public Sub LanguageMenuRetextsTheWindowsAndIsRemembered()
