@@ -79,6 +79,19 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub StartupModeButtonsChooseTheMode()
+        Station.Prepare("FolderExist;A;C:\DWS\Startup")
+        Dim Main As Frm_Main = Station.OpenMainWindow(Station.RelayStationIni)
+        Main.TabControl1.SelectedTab = Main.Tab_General
+        Main.RdbModeRelayExpress.Checked = True
+        Assert.Equal("RMSRelayExpress", Sitedata.StartupMode)
+        Main.RdbModePacket.Checked = True
+        Assert.Equal("Mode : RMSPacket", Main.TSLMode.Text)
+        Main.SaveSettingsToolStripMenuItem.PerformClick()
+        Assert.Equal("RMSPacket", Station.IniValue("Settings", "Startup Mode"))
+    End Sub
+
+    <Fact>
     Public Sub TabVisitsAreRecorded()
         Station.Prepare("FolderExist;A;C:\DWS\Startup")
         Dim Main As Frm_Main = Station.OpenMainWindow(Station.SingleStationIni)
