@@ -238,7 +238,9 @@ Partial Public Class Frm_Main
             TxbVHFTNCTCPPort.Enabled = False
         End If
 
-        DualRMS_First.TNCComPort = CmbVHFTNCComPort.SelectedItem.ToString
+        If CmbVHFTNCComPort.SelectedItem IsNot Nothing Then
+            DualRMS_First.TNCComPort = CmbVHFTNCComPort.SelectedItem.ToString
+        End If
     End Sub
 
     Private Sub RdbUHFViaTCP_CheckedChanged(sender As Object, e As EventArgs) Handles RdbDualWELDEDEX_UHFViaTCP.CheckedChanged
