@@ -27,6 +27,8 @@ Friend Module Station
     ''' port of this machine unless Settings says otherwise.
     ''' </summary>
     Public Sub Prepare(CheckFile As String, Optional Settings As Dictionary(Of String, String) = Nothing)
+        ' No countdown to the main window left running by an earlier test's check window.
+        DWC.My.MyProject.Forms.Frm_CheckEnv.TimerContinueButton.Enabled = False
         Root = Path.Combine(Path.GetTempPath(), "dwc-test-" & Guid.NewGuid().ToString("N"), "DWS")
         Directory.CreateDirectory(Path.GetDirectoryName(Root))
         ' The stand-ins (notepad.exe, the stand-in program) note what they opened in $DWC_RUN/opened.log.
@@ -177,5 +179,6 @@ Friend Class StandInServer
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Server.Kill()
+        Server.WaitForExit()
     End Sub
 End Class
