@@ -117,7 +117,10 @@ Friend Module DWCProcess
             End While
             Threading.Thread.Sleep(500)
             Ended = DWC.HasExited
-            If Not Ended Then DWC.Kill()
+            If Not Ended Then
+                DWC.Kill()
+                DWC.WaitForExit()
+            End If
         End Using
         Return Done()
     End Function
