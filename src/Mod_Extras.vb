@@ -37,8 +37,6 @@ Module Mod_Extras
     Public Sub Make_Checked_List()
         Dim checkedOK As Boolean
 
-        checkedOK = True
-
         ' The checked list is rebuilt from scratch from the quick list each time.
         Extra_list_init()
 
@@ -48,6 +46,7 @@ Module Mod_Extras
 
             For i = 0 To UBound(ExtraQuickList)
                 With ExtraQuickList(i)
+                    checkedOK = True
 
                     ' An empty working folder becomes the program's folder before the existence
                     ' check.
@@ -133,7 +132,7 @@ Module Mod_Extras
                 If .iconfile <> "" Then
                     If IO.File.Exists(.iconfile) Then
                         Try
-                            Icon = Image.FromFile(.iconfile)
+                            Icon = Image.FromStream(IO.File.OpenRead(.iconfile))
                         Catch ex As Exception
                             Icon = Nothing
                         End Try
