@@ -973,7 +973,7 @@ Module Mod_ChkEnv
                                         ExtraErrString = ExtraErrString & m_Lang.Translate_Text("TEXT0027", "", "", "") & " " & ExtraAppPath & " " & m_Lang.Translate_Text("TEXT0029", "", "", "")
                                     End If
                                     If arrText.Count >= 4 Then
-                                        ExtraMenuPath = arrText(3)
+                                        ExtraMenuPath = SubstituteRealRootDir(arrText(3))
                                     Else
                                         ExtraMenuPath = ""
                                     End If
