@@ -18,15 +18,32 @@ Module Mod_SerialPort
     End Sub
 
     ''' <summary>
-    ''' Fills ComPortList with the serial ports of this computer; Nothing when there is none.
+    ''' Fills ComPortList with the serial ports of this computer, under their device names where WMI
+    ''' answers, else under their port names; Nothing when there is none.
     ''' </summary>
     Public Sub GetCommPortList()
+        Dim Name As String = ""
+        Dim Description As String = ""
         ComPortList = Nothing
-        For Each PortName As String In System.IO.Ports.SerialPort.GetPortNames()
-            If ComPortList Is Nothing Then ReDim ComPortList(0) Else ReDim Preserve ComPortList(UBound(ComPortList) + 1)
-            ComPortList(UBound(ComPortList)).ComPort = PortName
-            ComPortList(UBound(ComPortList)).Description = "Serial Port"
-        Next
+        Try
+            Using Searcher As New System.Management.ManagementObjectSearcher("SELECT Caption FROM Win32_PnPEntity WHERE Caption LIKE '%(COM%)'")
+                For Each Device As System.Management.ManagementObject In Searcher.Get()
+                    ConvertToNameDescription(CStr(Device("Caption")), Name, Description)
+                    AddComPort(Name, Description)
+                Next
+            End Using
+        Catch ex As Exception
+            ComPortList = Nothing
+            For Each PortName As String In System.IO.Ports.SerialPort.GetPortNames()
+                AddComPort(PortName, "Serial Port")
+            Next
+        End Try
+    End Sub
+
+    Private Sub AddComPort(Name As String, Description As String)
+        If ComPortList Is Nothing Then ReDim ComPortList(0) Else ReDim Preserve ComPortList(UBound(ComPortList) + 1)
+        ComPortList(UBound(ComPortList)).ComPort = Name
+        ComPortList(UBound(ComPortList)).Description = Description
     End Sub
 
     ''' <summary>
