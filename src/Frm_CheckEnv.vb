@@ -312,8 +312,9 @@ End_of_CLI:
     End Sub
 
     Private Sub RtbCheckResults_LinkClicked(sender As Object, e As LinkClickedEventArgs) Handles RtbCheckResults.LinkClicked
-        ' Opens the clicked link text with its default handler.
-        System.Diagnostics.Process.Start(e.LinkText)
+        ' Opens the clicked link text in the default browser through explorer.exe (Mono cannot
+        ' shell-execute a URL itself).
+        System.Diagnostics.Process.Start("explorer.exe", """" & e.LinkText & """")
     End Sub
 
     ''' <summary>

@@ -270,8 +270,8 @@ Public Class Frm_Tutorial
     Private Sub RichTextBox1_LinkClicked(ByVal sender As Object, ByVal e As  _
 System.Windows.Forms.LinkClickedEventArgs) Handles RichTextBox1.LinkClicked
         Dim pro As New Process
-        ' Process.Start with a URL opens it in the default browser through the shell.
-        Process.Start(e.LinkText)  'This is the text you wish to click
+        ' explorer.exe opens a URL in the default browser (Mono cannot shell-execute a URL itself).
+        Process.Start("explorer.exe", """" & e.LinkText & """")  'This is the text you wish to click
     End Sub
 
     Private Sub CmbTutorialIndex_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CmbTutorialIndex.SelectedIndexChanged

@@ -32,6 +32,8 @@ Public Class ToolsTests
         Dim Topic As LinkLabel = Tutorial.TabControlTutorial.TabPages(0).Controls.OfType(Of LinkLabel).Single(Function(l) l.Text = "Starting the programs")
         Fire(Topic, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(Topic.Links(0)))
         Assert.Contains("press Start programs", Tutorial.RichTextBox1.Text)
+        Fire(Tutorial.RichTextBox1, "OnLinkClicked", New LinkClickedEventArgs("http://127.0.0.1/help#start"))
+        Assert.True(SpinWait.SpinUntil(Function() Station.Opened().Contains("explorer.exe http://127.0.0.1/help#start"), 5000))
         Tutorial.CmbTutorialIndex.SelectedItem = "profile"
         Assert.Equal("The station", Tutorial.TabControlTutorial.TabPages(1).Controls.OfType(Of LinkLabel).Single().Text)
         Tutorial.Close()
@@ -115,6 +117,8 @@ Public Class ToolsTests
             Assert.True(Check.Visible)
             Check.BtnCheckEnvClipboard.PerformClick()
             Assert.Equal(strCheckLogAll, Clipboard.GetText())
+            Fire(Check.RtbCheckResults, "OnLinkClicked", New LinkClickedEventArgs(Server.Url))
+            Assert.True(SpinWait.SpinUntil(Function() Station.Opened().Contains("explorer.exe " & Server.Url), 5000))
             Assert.True(Check.TimerContinueButton.Enabled)
             Assert.Contains("status=G", Server.UsageReport())
             Main.Hide()
