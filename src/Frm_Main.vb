@@ -713,8 +713,10 @@ Partial Public Class Frm_Main
 
     ''' <summary>
     ''' Undoes a previous Switch_basicmode: all tab pages in designer order and the controls it hides.
+    ''' The first page is selected, since Mono leaves a removed selected page's successor blank.
     ''' </summary>
     Public Sub RefreshForm()
+        TabControl1.SelectedIndex = 0
         Dim Pages() As TabPage = {Tab_General, Tab_StationInfo, Tab_WELDEDEX_Packet, Tab_StationInfoDualRMS, Tab_VHF_RMS, Tab_UHF_RMS, Tab_ProgramStatus, Tab_SyncFolder}
         For Index As Integer = 0 To UBound(Pages)
             If Not TabControl1.TabPages.Contains(Pages(Index)) Then TabControl1.TabPages.Insert(Index, Pages(Index))
