@@ -136,7 +136,7 @@ Public Class ToolsTests
         Dim Main As Frm_Main = Station.OpenMainWindow(Station.SingleStationIni)
         Main.OpenBackupFolderToolStripMenuItem.PerformClick()
         Main.OpenLogsFolderToolStripMenuItem.PerformClick()
-        Assert.True(SpinWait.SpinUntil(Function() Station.Opened().Contains("/Config/Logs"), 5000))
+        Assert.True(SpinWait.SpinUntil(Function() Station.Opened().Contains("/Config/Logs") AndAlso Station.Opened().Contains("/Config/Backups"), 5000))
         Assert.Contains("explorer.exe " & Station.Root & "/Config/Backups", Station.Opened())
     End Sub
 
