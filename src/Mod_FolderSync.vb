@@ -264,7 +264,7 @@ Module Mod_FolderSync
                 Dim LocalFileName As String
                 Dim LocalMD5 As String
                 Dim CheckMd5Failed As Boolean = False
-                For i = 0 To UBound(FolderInfo)
+                For i = 0 To If(FolderInfo Is Nothing, -1, UBound(FolderInfo))
                     FolderInfo(i).uptodate = True
                     LocalFileName = SyncFolder.FolderName & Path.DirectorySeparatorChar & FolderInfo(i).Filename
                     If (File.Exists(LocalFileName)) Then

@@ -96,6 +96,19 @@ Public Class NetworkTests
     End Sub
 
     <Fact>
+    Public Sub AnEmptyServerFolderIsSynchronized()
+        Using Server As New StandInServer()
+            Server.Serve("downloads/dwc_checks_v2_6.txt", "SyncedFolder;A;C:\DWS\SyncedFolder;x;x")
+            Station.Prepare("", Server.Settings())
+            Dim Main As Frm_Main = Station.OpenMainWindow(Station.SingleStationIni)
+            Assert.Equal(SyncFolderStatusEnum.Synchronized, SyncFolder.status)
+            Main.BtnSyncSynchronizedFolder.PerformClick()
+            Assert.Equal(SyncFolderStatusEnum.Synchronized, SyncFolder.status)
+            Assert.Equal("-", Main.LblTabSynchronizedFolder.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CheckEnvironmentReportsUsageWithTheStatus()
         Using Server As New StandInServer()
             Server.Serve("downloads/dwc_checks_v2_6.txt", "FolderExist;A;C:\DWS\NoSuchFolder")
