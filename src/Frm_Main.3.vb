@@ -88,7 +88,7 @@ Partial Public Class Frm_Main
 
         strURL = AppDefaults.DWS_YOUTUBE_CHANNEL
         Try
-            Process.Start(strURL)      'open url in default system browser
+            Process.Start("explorer.exe", """" & strURL & """")      'open url in default system browser
         Catch ex As Exception
             MsgBox("Error starting webbrowser for " & strURL, vbOKOnly + vbExclamation, cThisApp.Title)
         End Try
@@ -100,7 +100,7 @@ Partial Public Class Frm_Main
 
         strURL = AppDefaults.DWS_URL
         Try
-            Process.Start(strURL)      'open url in default system browser
+            Process.Start("explorer.exe", """" & strURL & """")      'open url in default system browser
         Catch ex As Exception
             MsgBox("Error starting webbrowser for " & strURL, vbOKOnly + vbExclamation, cThisApp.Title)
         End Try
@@ -111,7 +111,7 @@ Partial Public Class Frm_Main
 
         strURL = AppDefaults.DWS_REVISION_HISTORY_URL
         Try
-            Process.Start(strURL)      'open url in default system browser
+            Process.Start("explorer.exe", """" & strURL & """")      'open url in default system browser
         Catch ex As Exception
             MsgBox("Revision history not found" & vbCrLf & ex.Message, vbOKOnly + vbInformation, cThisApp.Title)
         End Try

@@ -1139,7 +1139,7 @@ Module Mod_ChkEnv
                 Wait(1000)
                 MsgBox(m_Lang.Translate_Text("TEXT0133", "", "", ""), MsgBoxStyle.Information + MsgBoxStyle.SystemModal, cThisApp.Title)
                 Try
-                    Call Process.Start(url)
+                    Call Process.Start("explorer.exe", """" & url & """")
                 Catch ex As Exception
                     MsgBox("Error starting webbrowser for " & url, MsgBoxStyle.Exclamation, cThisApp.Title)
                 End Try
@@ -1179,7 +1179,7 @@ Module Mod_ChkEnv
         ' box is closed.
         If MsgBox(m_Lang.Translate_Text("TEXT0133", "", "", ""), mystyle, title) = MsgBoxResult.Ok Then
             Try
-                Call Process.Start(url)
+                Call Process.Start("explorer.exe", """" & url & """")
             Catch ex As Exception
                 MsgBox("Error starting webbrowser for " & url, MsgBoxStyle.Exclamation, cThisApp.Title)
             End Try
