@@ -527,7 +527,7 @@ Partial Public Class Frm_Main
                 End If
         End Select
 
-        ' Reset to GreenOK just before CheckItemsFromCheckFile and SetColorMenuStrip, so the menu
+        ' Reset to CheckStatus.Green just before CheckItemsFromCheckFile and SetColorMenuStrip, so the menu
         ' colour comes from this pass and not from a status left by an earlier check.
         TheCheckStatus = CheckStatus.Green
         CheckItemsFromCheckFile()

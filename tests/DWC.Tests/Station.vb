@@ -172,7 +172,8 @@ Friend Class StandInServer
 
     ''' <summary>
     ''' Waits for the usage report that Tools > Check environment sends from its own thread; that
-    ''' thread pumps window messages, so it must be done before a test goes on with the windows.
+    ''' thread sleeps before it reads the check status and sends, so it must be done before a test
+    ''' goes on.
     ''' </summary>
     Public Function UsageReport() As String
         Dim Log As String = Path.Combine(Www, "logger", "usage.log")

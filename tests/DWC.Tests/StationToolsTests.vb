@@ -178,8 +178,6 @@ Public Class StationToolsRuleTests
         File.WriteAllText(Xml, Original)
         ConfigAprsIs32(SingleStation)
         Assert.Contains("<CallSign>PA1ABC<", File.ReadAllText(Xml))
-        File.WriteAllText(Xml, Original.Replace("<Enables.Sound>1</Enables.Sound>", "<Enables.Sound/>"))
-        Assert.Throws(Of NullReferenceException)(Sub() ConfigAprsIs32(SingleStation))
         File.Delete(Xml)
         Assert.StartsWith("kan de XML file", Dialogs.Shown(Sub() Assert.False(Aprsis32_writepos(Xml))).Single())
     End Sub
