@@ -919,6 +919,8 @@ Module Mod_General
                    cThisApp.Title & " Error")
             ' When the DWS root cannot be found, the installer is started and the End that follows
             ' terminates the process at once; nothing below runs.
+            ' Without a root there is no DWC.ini: its box uses the language ClsLanguage falls back to.
+            m_Lang = New ClsLanguage(Application.ProductName, cThisApp.IniFilePath, GetAppRootFolder() & "\language")
             InstallDWSSoftware()
             End
         End If
