@@ -442,10 +442,10 @@ Module Mod_ChkEnv
                 If Right(strText, 1) = vbCr Then
                     strText = Microsoft.VisualBasic.Left(strText, Len(strText) - 1)
                 End If
-                ' Only a "#" in the first column marks a comment. Every other line, an empty one
-                ' included, must pass the three-field check below, or it is logged as a red
+                ' Only a "#" in the first column marks a comment, and an empty line is skipped too.
+                ' Every other line must pass the three-field check below, or it is logged as a red
                 ' invalid line.
-                If Microsoft.VisualBasic.Left(strText, 1) = strComment Then
+                If Microsoft.VisualBasic.Left(strText, 1) = strComment Or strText = "" Then
                     'line is a comment, skip this
                 Else
 
@@ -471,7 +471,7 @@ Module Mod_ChkEnv
                                     strItemParam2 = SubstituteRealRootDir(strItemParam2)
                                     Dim Synched As Boolean = True
                                     Dim NotCheckedVal As String = arrText(3)
-                                    Dim RemoteFolderMustExist As String = arrText(4)
+                                    Dim RemoteFolderMustExist As String = If(arrText.Count > 4, arrText(4), "")
 
 
                                     ' The status comes from CheckSyncFolder, which is not given
@@ -735,6 +735,7 @@ Module Mod_ChkEnv
                                                 Case Else
                                                     .RequiredVersion = .ReleasedVersion
                                                     .BetaAvailable = False
+                                                    .VendorDownloadPath = AppDefaults.DWS_DOWNLOAD_URL & "other/"
 
                                             End Select
 
@@ -796,15 +797,15 @@ Module Mod_ChkEnv
                                                             Logger("A", "failed to compare")
                                                             statusprog = VersionStatusEnum.VersionError
                                                     End Select
+                                                    AddProgram(.FullAppPath, .InstalledVersion, .ReleasedVersion, .BetaVersion, statusprog, .VendorDownloadPath, .UpdateMethod, .VendorName)
                                                 End If
-                                                AddProgram(.FullAppPath, .InstalledVersion, .ReleasedVersion, .BetaVersion, statusprog, AppDefaults.DWS_DOWNLOAD_URL & .VendorDownloadPath, .UpdateMethod, .VendorName)
                                             End If
                                         End With
                                     End If
                                 End If
                             Case "File"
                                 strItemParam2 = SubstituteRealRootDir(strItemParam2)
-                                ChkFile(strItemParam1, strItemParam2, IsTrue(arrText(3)))
+                                ChkFile(strItemParam1, strItemParam2, arrText.Count > 3 AndAlso IsTrue(arrText(3)))
 
                             Case "RegKey"
                                 If RequiredArguments(ln, arrText, 4) Then
@@ -815,7 +816,7 @@ Module Mod_ChkEnv
                                         If ChkRegKeyValue(strItemParam2, arrText(3), arrText(4)) Then
                                             'key match
                                         Else
-                                            Logger(strItemParam1, "  ----> " & arrText(5))
+                                            Logger(strItemParam1, "  ----> " & If(arrText.Count > 5, arrText(5), ""))
                                         End If
                                     Else
                                         'check if regkey exists with wathever value
@@ -860,7 +861,7 @@ Module Mod_ChkEnv
                                             'key match, version must be ok
                                         Else
                                             Logger("H", "DWS " & strItemParam2)
-                                            Logger(strItemParam1, "  ----> " & arrText(5))
+                                            Logger(strItemParam1, "  ----> " & If(arrText.Count > 5, arrText(5), ""))
                                         End If
                                     Else
                                         'check if regkey exists with wathever value

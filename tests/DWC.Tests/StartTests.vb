@@ -49,4 +49,23 @@ Public Class CheckFileTests
         Station.CheckEnvironment()
         Assert.Equal(CInt(CheckStatus.Red), TheCheckStatus)
     End Sub
+
+    <Fact>
+    Public Sub OptionalFieldsMayBeLeftOutAndEmptyLinesAreSkipped()
+        Station.Prepare("File;A;C:\DWS\APRSIS32\aprsis32.xml" & vbLf & "RegKey;A;" & Station.DWSKey & ";Version;9.9.9" & vbLf &
+            "DWS RegKey;A;Version;9.9.9" & vbLf & "SyncedFolder;A;C:\DWS\SyncedFolder;x" & vbLf)
+        Station.CheckEnvironment()
+        Assert.Equal(CInt(CheckStatus.Amber), TheCheckStatus)
+        Assert.DoesNotContain("Invalid line", strCheckLogAll)
+    End Sub
+
+    <Fact>
+    Public Sub ProgramIfExistsListsOnlyInstalledProgramsWithTheirVendorsDownload()
+        Station.Prepare("Program If Exists;A;C:\DWS\PH3J\nosuch.exe;1.0.0.0;update;wo;N/A;ph3j" & vbLf &
+            "Program If Exists;A;C:\DWS\PH3J\pktagent.exe;1.0.0.0;update;wo;N/A;ph3j" & vbLf &
+            "Program If Exists;A;C:\DWS\PH3J\pktmoni.exe;1.0.0.0;update;wo;N/A;uz7ho")
+        File.WriteAllText(Path.Combine(Station.Root, "Config", "DWC.ini"), "[Settings]" & vbCrLf & "Basic Mode=Dual RMS / Relay Trimode" & vbCrLf)
+        Station.CheckEnvironment()
+        Assert.Equal({"http://127.0.0.1:9/pktagent.exe", "http://127.0.0.1:9/other/pktmoni.exe"}, UpdateList.Select(Function(P) P.FileURL))
+    End Sub
 End Class
