@@ -27,6 +27,8 @@ Module Mod_Extras
         Dim tExtraProgs As New System.Threading.Thread(AddressOf Do_buttons_extra_programs)
         tExtraProgs.Name = cThisApp.Title & " Extra Apps"
 
+        ' The buttons of the old list are removed before the list is replaced.
+        Removebuttonsextraprograms()
         Make_Checked_List()
         Do_buttons_extra_programs()
 
@@ -192,6 +194,8 @@ Module Mod_Extras
                         ' before the list is replaced.
                         If Z.Name = "EP_" & ExtraPrograms(i).name Then
                             Frm_Main.GrbExtraPrograms.Controls.Remove(Z)
+                            Z.Image?.Dispose()
+                            Z.Dispose()
                         End If
                     Next
                 End If

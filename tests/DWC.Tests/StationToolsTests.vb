@@ -49,6 +49,11 @@ Public Class StationToolsTests
         Assert.True(SpinWait.SpinUntil(Function() Station.Opened().Contains("vara.exe"), 5000))
         Assert.Contains("soundmodem.exe in " & Station.Root & "/UZ7HO -m", Station.Opened())
         Assert.Contains("vara.exe in " & Station.Root & "/VARA HF " & vbLf, Station.Opened())
+        ' A new check file without Modem: its button goes at the next switch of the basic mode.
+        File.WriteAllText(Path.Combine(Station.Root, "Config", "dwc_checks_v2_6.txt"), "Extra;Radio;C:\DWS\VARA HF\vara.exe")
+        Station.CheckEnvironment()
+        Switch_basicmode()
+        Assert.Equal({"Radio"}, Main.GrbExtraPrograms.Controls.OfType(Of Button).Where(Function(b) b.Name.StartsWith("EP_")).Select(Function(b) b.Text))
     End Sub
 
     <Fact>
