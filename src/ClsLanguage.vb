@@ -313,6 +313,7 @@ Public Class ClsLanguage
             End If
             RecCounter = RecCounter + 1
         Loop
+        sr.Close()
         Return ret
     End Function
 
@@ -363,7 +364,7 @@ Public Class ClsLanguage
                 ' in Languages leaves the current language unchanged.
                 Read_languageFile(Languages(FoundPosition).Filename, FoundPosition)
             Else
-                MsgBox("can not locate language file for language " & value & ".", MsgBoxStyle.Critical, "strAppName")
+                MsgBox("can not locate language file for language " & value & ".", MsgBoxStyle.Critical, Application.ProductName)
             End If
 
         End Set
@@ -458,7 +459,7 @@ Public Class ClsLanguage
                 Next
             End If
 
-            If x = -1 Then
+            If x = -1 And strKey.Length >= 4 Then
                 ' key not found
                 c_LogText = "Key not found: [" & strKey & "]"
                 c_LogSeverity = "E"
@@ -522,7 +523,7 @@ Public Class ClsLanguage
         End If
         If x = -1 Then
             ' key not found
-            c_LogText = "Key not found: [" & ItemName & "] " & control.Parent.ToString
+            c_LogText = "Key not found: [" & ItemName & "] " & control.Parent?.ToString
             c_LogSeverity = "E"
             c_NumErrors += 1
             SendLogMsg = True
@@ -531,7 +532,7 @@ Public Class ClsLanguage
                 control.Text = Translation(x).Text
             Else
                 'empty key
-                c_LogText = "Key is empty : [" & ItemName & "] " & " " & control.Parent.ToString
+                c_LogText = "Key is empty : [" & ItemName & "] " & " " & control.Parent?.ToString
                 c_LogSeverity = "E"
                 c_NumErrors += 1
                 SendLogMsg = True

@@ -432,7 +432,7 @@ Module Mod_VBS_Script
         Add_line("' Excute program ")
         ' Window style 1 with wait False returns as soon as the program is launched. The Sleep
         ' calls after each Run are therefore the only spacing between starts.
-        Add_line("   shell.Run Chr(34) & sFile & Chr(34) & sAttr, 1, False  ")
+        Add_line("   shell.Run Chr(34) & sFile & Chr(34) & "" "" & sAttr, 1, False  ")
         Add_line("   If Err.Number <> 0 Then ")
         Add_line("      wscript.echo ""Fout opgetreden in Winlink startscript."" &vbcrlf &vbcrlf & ""Onderdeel: "" & sFile &vbcrlf &vbcrlf & ""Kan programma "" & sFile & "" niet starten."" ")
         Add_line("   End If ")

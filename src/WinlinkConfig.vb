@@ -1244,12 +1244,13 @@ Module WinlinkConfig
                             Node_TNC.InnerText = str
                     End Select
                 Next
-                xmldocument.PreserveWhitespace = True
-                xmldocument.Save(xmlFile)
             End If
         Else
             StrLogging &= "  !!! No WELDEDEX_PA  port defined , define this port first"
         End If
+        xmldocument.PreserveWhitespace = True
+        xmldocument.Save(xmlFile)
+        blnReturn = True
 
         ConfigAprsIs32 = blnReturn
     End Function

@@ -13,7 +13,10 @@ Public Class ConfigTests
         Assert.Equal("PA4RLY", Station.IniValue("Properties", "Site Callsign", "RMS Relay/RMS Relay.ini"))
         Assert.Equal("True", Station.IniValue("Site Properties", "Use RMS Relay", "RMS Packet/RMS Packet.ini"))
         Assert.True(File.Exists(Path.Combine(Station.Root, "RMS Packet", "Data", "DWS_WELDEDEX_KISS.aps")))
-        Assert.Contains("Start RMS Relay", File.ReadAllText(Path.Combine(Station.Root, "Startup", "Start_Winlink_noautostartafterreboot.vbs")))
+        Dim Script As String = File.ReadAllText(Path.Combine(Station.Root, "Startup", "Start_Winlink_noautostartafterreboot.vbs"))
+        Assert.Contains("Start RMS Relay", Script)
+        ' The attributes (START MINIMIZE) follow the quoted program path after a space.
+        Assert.Contains("shell.Run Chr(34) & sFile & Chr(34) & "" "" & sAttr,", Script)
         Assert.Contains("DWC_", String.Join(" ", Directory.GetFiles(Path.Combine(Station.Root, "Config", "Backups"), "*pktagent.ini")))
         Assert.Equal("Writing the configuration files", Main.LblModifiedFilesHead.Text)
         Assert.Equal("Start programs", Main.BtnStartStop.Text)

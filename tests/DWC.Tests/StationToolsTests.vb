@@ -171,18 +171,19 @@ Public Class StationToolsRuleTests
     End Sub
 
     <Fact>
-    Public Sub APRSIS32FileIsSavedOnlyForThePacketAgentPort()
+    Public Sub APRSIS32FileIsSavedAlsoWithoutThePacketAgentPort()
         Station.Prepare("FolderExist;A;C:\DWS\Startup")
         Station.OpenMainWindow(Station.SingleStationIni)
         Dim Xml As String = Path.Combine(Station.Root, "APRSIS32", "aprsis32.xml")
         Dim Original As String = File.ReadAllText(Xml)
         SingleStation.IniFilePath_APRSIS = Xml
         File.WriteAllText(Xml, Original.Replace("WELDEDEX_PA", "OTHER"))
-        ConfigAprsIs32(SingleStation)
-        Assert.Contains("<CallSign>MYCALL<", File.ReadAllText(Xml))
-        File.WriteAllText(Xml, Original)
-        ConfigAprsIs32(SingleStation)
+        Assert.True(ConfigAprsIs32(SingleStation))
         Assert.Contains("<CallSign>PA1ABC<", File.ReadAllText(Xml))
+        Assert.Contains("<XmitEnabled>1<", File.ReadAllText(Xml))
+        File.WriteAllText(Xml, Original)
+        Assert.True(ConfigAprsIs32(SingleStation))
+        Assert.Contains("<XmitEnabled>0<", File.ReadAllText(Xml))
         File.Delete(Xml)
         Assert.StartsWith("kan de XML file", Dialogs.Shown(Sub() Assert.False(Aprsis32_writepos(Xml))).Single())
     End Sub

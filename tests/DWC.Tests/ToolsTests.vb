@@ -181,6 +181,14 @@ Public Class ToolsRuleTests
         Assert.Equal("Can not copy a to b: c", m_Lang.Translate_Text("TEXT0115", "a", "b", "c"))
         Assert.Equal("Can not copy {text} to b: c", m_Lang.Translate_Text("TEXT0115", "", "b", "c"))
         Assert.Equal("?NoSuchKey", m_Lang.Translate_Text("NoSuchKey"))
+        ' A key too short to look up is one error; a form without its key leaves its text.
+        Dim Errors As Integer = m_Lang.Num_Errors
+        Assert.Equal("*ab*", m_Lang("ab"))
+        Assert.Equal(Errors + 1, m_Lang.Num_Errors)
+        Using Window As New Form With {.Name = "NoSuchForm", .Text = "As it was"}
+            m_Lang.Translate_control(Window)
+            Assert.Equal("As it was", Window.Text)
+        End Using
     End Sub
 
     <Fact>
