@@ -219,8 +219,10 @@ Module Mod_UpdateFiles
 														' .install by archive extract in Folder
 														If Not Mod_UpdateFiles.UnzipArchive(UnknownWording, FullArchivePath, .Folder, .ProcessName) Then
 															MsgBox(UnknownWording, vbOKOnly + vbCritical, cThisApp.Title)
+															boolUpdate = False
 														End If
-
+													Else
+														boolUpdate = False
 													End If
 													boolVersionChanged = True
 												End If
@@ -384,6 +386,7 @@ Module Mod_UpdateFiles
 			End If
 		Next
 endloop:
+		Archive.Dispose()
 		Return (boolReturn)                             ' return sucess or failure
 	End Function
 
@@ -459,6 +462,7 @@ endloop:
 		Proc_stop = -1
 		Try
 			For Each GetProcess As Process In Process.GetProcessesByName(strProcessName)
+				MaxLoop = 0
 				GetProcess.CloseMainWindow()
 				Wait(1000)
 				' loop until all processes are stopped
@@ -475,13 +479,13 @@ endloop:
 						MaxLoop += 1
 						If MaxLoop >= MaxTry Then
 							Proc_stop = 2         ' process not stopped, user action required
-							If GetProcess.HasExited Then Exit Function
+							If GetProcess.HasExited Then Continue For
 							GetProcess.Kill()
-							Exit Function
+							Continue For
 						End If
 					End If
 				Loop
-				Proc_stop = 1           ' done
+				If Proc_stop <> 2 Then Proc_stop = 1           ' done
 			Next
 		Catch ex As Exception        ' stop failed
 			Proc_stop = -1

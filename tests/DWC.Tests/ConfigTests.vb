@@ -50,12 +50,18 @@ Public Class ConfigTests
         Station.Prepare("FolderExist;A;C:\DWS\Startup")
         Dim Program As String = Path.Combine(Path.GetDirectoryName(Station.Root), "pktagent")
         File.Copy("/bin/sleep", Program)
-        Using Agent As Process = Process.Start(Program, "600")
+        ' Two more instances that do not close when asked: each is killed after its own five waits.
+        Dim Stubborn As String = Path.Combine(Path.GetDirectoryName(Station.Root), "stubborn", "pktagent")
+        Directory.CreateDirectory(Path.GetDirectoryName(Stubborn))
+        File.Copy("/bin/bash", Stubborn)
+        Dim Ignore As String = "-c ""trap '' TERM; while :; do sleep 1; done"""
+        Using Agent As Process = Process.Start(Program, "600"), Second As Process = Process.Start(Stubborn, Ignore), Third As Process = Process.Start(Stubborn, Ignore)
             Dim Main As Frm_Main = Station.OpenMainWindow(Station.RelayStationIni)
             Main.TabControl1.SelectedTab = Main.Tab_General
             Assert.Equal("Stop programs", Main.BtnStartStop.Text)
             Main.BtnStartStop.PerformClick()
             Assert.True(Agent.HasExited)
+            Assert.True(Second.WaitForExit(1000) And Third.WaitForExit(1000))
             Assert.Equal("Start programs", Main.BtnStartStop.Text)
         End Using
     End Sub

@@ -71,6 +71,19 @@ Public Class NetworkTests
     End Sub
 
     <Fact>
+    Public Sub AProgramUpdateThatCannotBeExtractedFails()
+        Using Server As New StandInServer()
+            Server.Serve("downloads/dwc_checks_v2_6.txt", ServedChecks)
+            Server.Serve("downloads/ph3j_sw/pktagent_1_2_0_0.zip", "not a zip")
+            Station.Prepare("", Server.Settings())
+            Station.OpenMainWindow(Station.SingleStationIni)
+            Dim Updated As Boolean = True
+            Assert.Equal(2, Dialogs.Shown(Sub() Updated = UpdateProgram("pktagent.exe")).Count)
+            Assert.False(Updated)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SyncNowMirrorsTheServerFolder()
         Using Server As New StandInServer()
             Server.Serve("downloads/dwc_checks_v2_6.txt", "FolderExist;A;C:\DWS\Startup")
