@@ -718,7 +718,7 @@ Partial Public Class Frm_Main
                 If CmbProfiles.Text <> "" Then
                     CmbProfiles.BackColor = Color.LightGreen
                     Call EnterNewProfileToList()
-                    Thread.Sleep(500)
+                    Wait(500)
                     CmbProfiles.BackColor = Color.White
                 Else
                     CmbProfiles.BackColor = Color.Red

@@ -200,6 +200,7 @@ Public Class Frm_Tutorial
             ' Only labels named "Index_..." are removed, so the label and combobox on this page
             ' stay.
             Me.TabControlTutorial.TabPages(1).Controls.Remove(labelToRemove)
+            labelToRemove.Dispose()
         Next
 
         For i As Integer = 0 To Mod_Tutorial.Index.Count - 1

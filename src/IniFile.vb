@@ -33,9 +33,9 @@ Public Class IniFile
 
     ' Read an Integer value from an INI file
     Public Function GetInteger(Section As String, Key As String, [Default] As Integer) As Integer
-        ' Stored text that is not a number makes CInt throw instead of falling back to the
-        ' default.
-        Return CInt(GetString(Section, Key, CStr([Default])))
+        ' Stored text that is not a number reads as the default.
+        Dim Value As String = GetString(Section, Key, CStr([Default]))
+        Return If(IsNumeric(Value), CInt(Value), [Default])
     End Function
 
     ' Read a Boolean value from an INI file

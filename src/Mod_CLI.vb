@@ -62,12 +62,12 @@ Module Mod_CLI
         If UCase(words(0)) = UCase("Autorun") Then
             commandline_OK = True
 
-            ' Exactly the command plus two name=value words. Any other count stops the whole
-            ' application here, so no caller sees a False for it.
+            ' Exactly the command plus two name=value words. Any other count returns False with
+            ' the reason.
             If words.Count <> 3 Then
                 Logger("E", "Missing parameter(s) , got this : " & command_line & " please be sure you run the latest version of the UIView32 mapserver")
                 Reason = m_Lang.Translate_Text("CLI_Missing_Parameters", command_line, "", "")
-                End
+                Return False
             End If
 
             ' Sized by word position so words(i) and both arrays share index i. Index 0 stays

@@ -1463,7 +1463,9 @@ Module Mod_ChkEnv
                     End If
                     File.Move(strTempFilePath, strLocalCheckFile)
                 End If
-            Catch ex2 As System.Net.HttpListenerException
+            Catch ex2 As System.Net.WebException When ex2.Status = System.Net.WebExceptionStatus.ProtocolError
+                GetCheckFile = False
+            Catch ex3 As IOException
                 GetCheckFile = False
             Catch ex As Exception
 

@@ -348,17 +348,17 @@ Module Mod_Extras
 
         If (IO.File.Exists(myFile)) Then
 
-            Dim objReader As New System.IO.StreamReader(myFile)
+            Using objReader As New System.IO.StreamReader(myFile)
 
-            Do While objReader.Peek() <> -1
+                Do While objReader.Peek() <> -1
 
-                Dim TextLine As String = objReader.ReadLine()
-                lineCount = lineCount + 1
-                Extra_List_add(TextLine)
+                    Dim TextLine As String = objReader.ReadLine()
+                    lineCount = lineCount + 1
+                    Extra_List_add(TextLine)
 
-            Loop
+                Loop
 
-            objReader.Close()
+            End Using
 
         Else
 

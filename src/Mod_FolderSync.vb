@@ -478,7 +478,7 @@ Module Mod_FolderSync
             Dim _json As String = listFile(3)
             Dim _filenameAtServer As String = listFile(2)
 
-            Dim queryParams As String = "?organization=" & organization & "&filename=" & fileName
+            Dim queryParams As String = "?organization=" & organization & "&filename=" & Uri.EscapeDataString(fileName)
             downloadUrl = downloadUrl & "get_file.php" & queryParams
             Try
                 Dim _request As HttpWebRequest = DirectCast(WebRequest.Create(downloadUrl), HttpWebRequest)
@@ -617,7 +617,7 @@ Module Mod_FolderSync
     End Sub
 
     Function List_file(downloadUrl As String, organization As String, filename As String) As String
-        Dim queryParams As String = "?organization=" & organization & "&filename=" & filename
+        Dim queryParams As String = "?organization=" & organization & "&filename=" & Uri.EscapeDataString(filename)
         downloadUrl = downloadUrl & "list_file.php" & queryParams
         Dim result As String
         Try

@@ -99,6 +99,9 @@ Module Mod_LatLonConversions
         'Westelijke lengtegraden volgen de conventie en worden negatief genomen.
         lengte = lengte + 180
         breedte = breedte + 90
+        ' The east and north edges (180 and 90) fall in the last field, R.
+        If lengte >= 360 Then lengte = 360 - Lon_Box_5 / 2
+        If breedte >= 180 Then breedte = 180 - Lat_Box_5 / 2
 
         Dim re_1 As String
         Dim re_2 As String

@@ -207,7 +207,7 @@ Module Mod_Tutorial
               Item.Filename = ""
               Item.Indexes = ""
               TopicCount += 1
-            Case 2, 3
+            Case Is >= 2
               Item.Name = tst(0)
               Item.Filename = tst(1)
               ' FirstTopic holds the file of the first line that names one.
@@ -216,7 +216,7 @@ Module Mod_Tutorial
               End If
               TopicCount += 1
 
-              If tst.Count = 3 Then
+              If tst.Count >= 3 Then
 
                 Dim indexes() As String = tst(2).Split(indexDelimiter)
 

@@ -37,40 +37,35 @@ Module Mod_Create2ndRMSFolder
         If RecreatePH3J Then
             folder = strDWS_Root & "\2ndRMS\ph3j"
             If Directory.Exists(folder) Then
-                CleanOK = DeleteFolder(folder, True)
-                If Not CleanOK Then MsgBox(m_Lang.Translate_Text("TEXT0113", folder, "Error deleting folder"), vbOKOnly + MsgBoxStyle.Exclamation, m_Lang.Translate_Text("TEXT0110", cThisApp.Title))
+                If Not DeleteFolder(folder, True) Then CleanOK = False : MsgBox(m_Lang.Translate_Text("TEXT0113", folder, "Error deleting folder"), vbOKOnly + MsgBoxStyle.Exclamation, m_Lang.Translate_Text("TEXT0110", cThisApp.Title))
             End If
         End If
 
         If RecreateUZ7HO Then
             folder = strDWS_Root & "\2ndRMS\uz7ho"
             If Directory.Exists(folder) Then
-                CleanOK = DeleteFolder(folder, True)
-                If Not CleanOK Then MsgBox(m_Lang.Translate_Text("TEXT0113", folder, "Error deleting folder"), vbOKOnly + MsgBoxStyle.Exclamation, m_Lang.Translate_Text("TEXT0110", cThisApp.Title))
+                If Not DeleteFolder(folder, True) Then CleanOK = False : MsgBox(m_Lang.Translate_Text("TEXT0113", folder, "Error deleting folder"), vbOKOnly + MsgBoxStyle.Exclamation, m_Lang.Translate_Text("TEXT0110", cThisApp.Title))
             End If
         End If
 
         If RecreateVARAFM Then
             folder = strDWS_Root & "\2ndRMS\vara fm"
             If Directory.Exists(folder) Then
-                CleanOK = DeleteFolder(folder, True)
-                If Not CleanOK Then MsgBox(m_Lang.Translate_Text("TEXT0113", folder, "Error deleting folder"), vbOKOnly + MsgBoxStyle.Exclamation, m_Lang.Translate_Text("TEXT0110", cThisApp.Title))
+                If Not DeleteFolder(folder, True) Then CleanOK = False : MsgBox(m_Lang.Translate_Text("TEXT0113", folder, "Error deleting folder"), vbOKOnly + MsgBoxStyle.Exclamation, m_Lang.Translate_Text("TEXT0110", cThisApp.Title))
             End If
         End If
 
         If RecreateRMSPacket Then
             folder = strDWS_Root & "\2ndRMS\rms packet"
             If Directory.Exists(folder) Then
-                CleanOK = DeleteFolder(folder, True)
-                If Not CleanOK Then MsgBox(m_Lang.Translate_Text("TEXT0113", folder, "Error deleting folder"), vbOKOnly + MsgBoxStyle.Exclamation, m_Lang.Translate_Text("TEXT0110", cThisApp.Title))
+                If Not DeleteFolder(folder, True) Then CleanOK = False : MsgBox(m_Lang.Translate_Text("TEXT0113", folder, "Error deleting folder"), vbOKOnly + MsgBoxStyle.Exclamation, m_Lang.Translate_Text("TEXT0110", cThisApp.Title))
             End If
         End If
 
         If RecreateAPRSIS Then
             folder = strDWS_Root & "\2ndRMS\aprsis32"
             If Directory.Exists(folder) Then
-                CleanOK = DeleteFolder(folder, True)
-                If Not CleanOK Then MsgBox(m_Lang.Translate_Text("TEXT0113", folder, "Error deleting folder"), vbOKOnly + MsgBoxStyle.Exclamation, m_Lang.Translate_Text("TEXT0110", cThisApp.Title))
+                If Not DeleteFolder(folder, True) Then CleanOK = False : MsgBox(m_Lang.Translate_Text("TEXT0113", folder, "Error deleting folder"), vbOKOnly + MsgBoxStyle.Exclamation, m_Lang.Translate_Text("TEXT0110", cThisApp.Title))
             End If
         End If
 
@@ -111,7 +106,7 @@ Module Mod_Create2ndRMSFolder
                     My.Computer.FileSystem.CopyFile(InstallFolder & "\pktdigi.ini", TargetFolder & "\2nd_pktdigi.ini")
                 End If
 
-                If Not File.Exists(TargetFolder & "\2nd_pktmoni.ini") Then
+                If File.Exists(InstallFolder & "\pktmoni.ini") AndAlso Not File.Exists(TargetFolder & "\2nd_pktmoni.ini") Then
                     My.Computer.FileSystem.CopyFile(InstallFolder & "\pktmoni.ini", TargetFolder & "\2nd_pktmoni.ini")
                 End If
 
@@ -220,7 +215,7 @@ Module Mod_Create2ndRMSFolder
 
             For idx = 0 To diar2.Length - 1
                 dri = diar2(idx)
-                Call DeleteFolder(dri.FullName, KeepIniFile)
+                If Not DeleteFolder(dri.FullName, KeepIniFile) Then blnOK = False
 
             Next
         End If

@@ -1603,11 +1603,12 @@ Module Mod_General
         For Each drivename In listOfDrives
             Drive = My.Computer.FileSystem.GetDriveInfo(drivename)
             Try
-                ' A drive that is not ready raises here, and its free space is then reported as
-                ' -1.
+                ' A drive that is not ready raises here, and its total size and free space are
+                ' then reported as -1.
                 Mb = Drive.TotalSize / (1024 * 1024)
                 Freemb = Drive.TotalFreeSpace / (1024 * 1024)
             Catch ex As Exception
+                Mb = -1
                 Freemb = -1
             End Try
 
@@ -2798,11 +2799,10 @@ Module Mod_General
             End If
 
 
-            FillTNCPorts(Frm_Main.CmbVHFTNCPort, DualRMS_First.TNCPort)
-
             If CInt(DualRMS_First.TNCPort) < 1 Or CInt(DualRMS_First.TNCPort) > 16 Then
                 DualRMS_First.TNCPort = "1"
             End If
+            FillTNCPorts(Frm_Main.CmbVHFTNCPort, DualRMS_First.TNCPort)
             If TNCHasMultiplePorts(DualRMS_First.TNCType) Then
                 .LblVHF_TNCPort.Visible = True
                 .CmbVHFTNCPort.Visible = True

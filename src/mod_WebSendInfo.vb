@@ -4,7 +4,8 @@ Module Mod_WebSendInfo
 
     Public Sub StartWebSendThread()
         Dim trWebSend As New Thread(AddressOf Report_Usage) With {
-            .Name = cThisApp.Title & " Report Usage"
+            .Name = cThisApp.Title & " Report Usage",
+            .IsBackground = True
         }
         trWebSend.Start()
     End Sub
@@ -55,7 +56,7 @@ Module Mod_WebSendInfo
             For iCounter = 0 To UpdateList.Count - 1
                 If UpdateList(iCounter).VersionStatus = VersionStatusEnum.Report Then
                     strNextRelease = "y"
-                    strExtraInfo = strExtraInfo & UpdateList(iCounter).ProcessName & ", " & UpdateList(iCounter).FileVersion
+                    strExtraInfo = strExtraInfo & If(strExtraInfo = "", "", "; ") & UpdateList(iCounter).ProcessName & ", " & UpdateList(iCounter).FileVersion
                 End If
             Next
         End If
@@ -101,10 +102,11 @@ Module Mod_WebSendInfo
                 'TLS 1.2 is the security protocol which is used by the .NET Framework WebClient class for secured connection negotiation with the server. Solution: Specify TLS Security protocols type at the beginning of your code. 
 
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
-                Dim client As New WebClient
-                If Strings.Left(client.DownloadString(strURL), 4) <> "OK :" Then
-                    success = False
-                End If
+                Using client As New WebClient
+                    If Strings.Left(client.DownloadString(strURL), 4) <> "OK :" Then
+                        success = False
+                    End If
+                End Using
             Catch ex As Exception
                 'HomeDNS offline with the Check Update website
                 success = False

@@ -3,12 +3,13 @@ Public Class IniFileTests
 
     <Fact>
     Public Sub ReadsValuesWithoutRegardToCaseAndDefaultsOtherwise()
-        File.WriteAllText(FileName, "; comment" & vbCrLf & "[Settings]" & vbCrLf & "Callsign = PA1ABC" & vbCrLf & "Empty=" & vbCrLf & "Port=8100" & vbCrLf)
+        File.WriteAllText(FileName, "; comment" & vbCrLf & "[Settings]" & vbCrLf & "Callsign = PA1ABC" & vbCrLf & "Empty=" & vbCrLf & "Port=8100" & vbCrLf & "Streams=many" & vbCrLf)
         Dim Ini As New IniFile(FileName)
         Assert.Equal("PA1ABC", Ini.GetString("settings", "CALLSIGN", "x"))
         Assert.Equal("x", Ini.GetString("Settings", "Empty", "x"))
         Assert.Equal("x", Ini.GetString("Other", "Callsign", "x"))
         Assert.Equal(8100, Ini.GetInteger("Settings", "Port", 0))
+        Assert.Equal(4, Ini.GetInteger("Settings", "Streams", 4))
         Assert.True(New IniFile(FileName & ".missing").GetBoolean("Settings", "Callsign", True))
     End Sub
 

@@ -143,7 +143,7 @@ Public Class ToolsTests
     <Fact>
     Public Sub AnUnhandledExceptionShowsTheCrashReportAndEndsDWC()
         Station.Prepare("FolderExist;A;C:\DWS\Startup")
-        File.WriteAllText(Path.Combine(Station.Root, "Config", "DWC.ini"), Station.SingleStationIni & "PHGPower=abc" & vbCrLf)
+        File.WriteAllText(Path.Combine(Station.Root, "Config", "DWC.ini"), Station.SingleStationIni & "TNCPort=abc" & vbCrLf)
         Dim Found As Boolean = False
         Dim Ended As Boolean
         ' Return presses the crash report's OK button, which has the focus; DWC then ends by itself.
