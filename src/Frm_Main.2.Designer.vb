@@ -616,7 +616,7 @@ Partial Class Frm_Main
         Me.LblTabGeneral.AccessibleDescription = "Dit is een test"
         Me.LblTabGeneral.AccessibleName = "test"
         Me.LblTabGeneral.BackColor = System.Drawing.Color.Gold
-        Me.LblTabGeneral.Location = New System.Drawing.Point(7, -42)
+        Me.LblTabGeneral.Location = New System.Drawing.Point(7, 0)
         Me.LblTabGeneral.Name = "LblTabGeneral"
         Me.LblTabGeneral.Size = New System.Drawing.Size(620, 36)
         Me.LblTabGeneral.TabIndex = 200
