@@ -29,6 +29,8 @@ Friend Module Station
     Public Sub Prepare(CheckFile As String, Optional Settings As Dictionary(Of String, String) = Nothing)
         ' No countdown to the main window left running by an earlier test's check window.
         DWC.My.MyProject.Forms.Frm_CheckEnv.TimerContinueButton.Enabled = False
+        ' No synchronized-folder status left by an earlier test's check: offline, it disables Sync now.
+        SyncFolder.status = SyncFolderStatusEnum.Unknown
         Root = Path.Combine(Path.GetTempPath(), "dwc-test-" & Guid.NewGuid().ToString("N"), "DWS")
         Directory.CreateDirectory(Path.GetDirectoryName(Root))
         ' The stand-ins (notepad.exe, the stand-in program) note what they opened in $DWC_RUN/opened.log.
