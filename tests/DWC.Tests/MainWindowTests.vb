@@ -25,6 +25,19 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub VHFTNCViaTCPNeedsNoCOMPort()
+        Station.Prepare("FolderExist;A;C:\DWS\Startup")
+        Dim Main As Frm_Main = Station.OpenMainWindow(Station.RelayStationIni.Replace("Normal RMS / Relay", "Dual RMS / Relay Trimode"))
+        ' The list as FillComPorts leaves it on a machine without serial ports.
+        FormFilling = True
+        Main.CmbVHFTNCComPort.Items.Clear()
+        FormFilling = False
+        Main.RdbDualWELDEDEX_VHFViaTCP.Checked = Not Main.RdbDualWELDEDEX_VHFViaTCP.Checked
+        Assert.Equal(Main.RdbDualWELDEDEX_VHFViaTCP.Checked, DualRMS_First.TNCViaTCP)
+        Assert.Equal(Main.RdbDualWELDEDEX_VHFViaTCP.Checked, Main.TxbVHFTNCTCPHost.Enabled)
+    End Sub
+
+    <Fact>
     Public Sub FillingTheFormWritesNothing()
         Station.Prepare("FolderExist;A;C:\DWS\Startup")
         Dim Main As Frm_Main = Station.OpenMainWindow(Station.SingleStationIni)
