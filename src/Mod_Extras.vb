@@ -27,9 +27,6 @@ Module Mod_Extras
         Dim tExtraProgs As New System.Threading.Thread(AddressOf Do_buttons_extra_programs)
         tExtraProgs.Name = cThisApp.Title & " Extra Apps"
 
-        ' The buttons of the old list are removed before the list is replaced.
-        Removebuttonsextraprograms()
-        Make_Checked_List()
         Do_buttons_extra_programs()
 
         Frm_Main.Refresh()
@@ -375,7 +372,9 @@ Module Mod_Extras
     Public Sub Do_buttons_extra_programs()
 
         ' Old buttons are removed before new ones are added, so an entry never gets two buttons.
+        ' The removal goes by the old list, so the list is replaced only after it.
         Removebuttonsextraprograms()
+        Make_Checked_List()
         Add_extra_app_buttons()
 
         Frm_Main.Refresh()
