@@ -1,4 +1,0 @@
-Partial Class Frm_Main
-    Inherits System.Windows.Forms.Form
-
-End Class
