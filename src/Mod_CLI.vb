@@ -41,7 +41,6 @@ Module Mod_CLI
         Dim errormessage As String = ""
         Dim ecode As Integer
         Dim commandline_OK As Boolean
-        Dim text As String
 
         commanderror = ""
 

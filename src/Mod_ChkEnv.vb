@@ -328,15 +328,9 @@ Module Mod_ChkEnv
         Dim strItemType As String
         Dim strItemParam1 As String
         Dim strItemParam2 As String
-        Dim strItemParam3 As String
-        Dim strItemParam4 As String
         Dim strItemParam5 As String
-        Dim strItemParam6 As String
         Dim strSeparator As String
         Dim strComment As String
-        Dim i As Integer
-        Dim intReturn As Integer
-        Dim status As VersionStatusEnum
 
         MustUpdateDWS = False
 
@@ -548,14 +542,7 @@ Module Mod_ChkEnv
                                 End If
                             Case "Program"
                                 If RequiredArguments(ln, arrText, 8) Then
-                                    Dim strInstalledVersion As String
-                                    Dim strReleasedVersion As String
-                                    Dim RequiredVersion As String
-                                    Dim strUpdateMethod As String
                                     Dim strVendorName As String
-                                    Dim blnBetAvailable As Boolean
-                                    Dim strBetaVersion As String
-                                    Dim strVendorDownloadPath As String
                                     Dim statusprog As VersionStatusEnum
                                     ' Program is one shared module-level value overwritten for
                                     ' every Program line. Any field a case does not assign keeps
@@ -1122,7 +1109,6 @@ Module Mod_ChkEnv
     Public Function StartDownloadNewDWSRelease(ByVal Released As String) As Boolean
         Dim url As String
         Dim title As String
-        Dim counter As Integer
         Dim title2 As String
         Dim mystyle As Microsoft.VisualBasic.MsgBoxStyle
         If cThisApp.InternetAvailable Then
@@ -1187,8 +1173,6 @@ Module Mod_ChkEnv
         End If
     End Function
     Public Function CheckDWSRoot() As Boolean
-        Dim intReturn As Integer
-        Dim strWrongFolder As String
         CheckDWSRoot = True
         ' The registry install path takes precedence, with the default drive and folder as
         ' fallback. The result is False only when the chosen folder does not exist.
@@ -1204,7 +1188,6 @@ Module Mod_ChkEnv
     Public Function SubstituteRealRootDir(FullPath As String) As String
         'strItemParam2 is a string, by default containing C:\DWS, maybe not the actual directory.  
         'his code and function will check if a different directory is used, and substitute that
-        Dim intPos As Integer
         SubstituteRealRootDir = FullPath
         Dim LenDWSRootDir As Integer
         Dim strggg As String
@@ -1224,7 +1207,6 @@ Module Mod_ChkEnv
     Public Function RequiredArguments(LineNumber As Integer, Items() As String, NumRequired As Integer) As Boolean
 
         Dim NumItems As Integer
-        Dim tempstring As String
         RequiredArguments = True
 
         'check correct number of arguments (params), else its not a valid command
@@ -1313,11 +1295,9 @@ Module Mod_ChkEnv
     Public Sub CheckTempFiles()
 
         Dim TMPFile As String
-        Dim FilesListProba As String
         Dim TotalSize As Long
         Dim FileSize As Long
         Dim rest As Integer
-        Dim retstr2 As String
 
         'init dynamic size array 
         BuildTMPFileList()
@@ -1391,7 +1371,6 @@ Module Mod_ChkEnv
     Public Function CheckMultipleDWSRootFolders(ByRef ErrorMsg As String) As Boolean
         Dim strMyDrive As String
         Dim strMyFolder As String
-        Dim strMyEseDrive As String
         Dim Drive As String
 
         ErrorMsg = ""
@@ -1428,7 +1407,6 @@ Module Mod_ChkEnv
         Dim strBackupFilePath As String
         Dim strTempFilePath As String
 
-        Dim DWCTempFolder As String
         Dim timeStamp As DateTime
 
 
@@ -1505,7 +1483,6 @@ Module Mod_ChkEnv
     Public Function ChkInstallRoot(ByVal strRootDir As String) As Boolean
 
         Dim strDWSRootShort As String
-        Dim StrTemp As String
 
         Try
 
@@ -1745,10 +1722,8 @@ Module Mod_ChkEnv
     End Function
 
     Public Function VersionCheck(ByVal tobechecked As String, ByVal reference As String, ByVal vendor As String) As VersionStatusEnum
-        Dim lngItems As Integer
         Dim lngCheckItems() As String
         Dim lngReferenceItems() As String
-        Dim intDifference As Integer
         Dim intReturn As Integer
         Dim i As Integer
         Dim blnBetaFound As Boolean
