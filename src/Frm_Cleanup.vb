@@ -24,10 +24,10 @@ Public Class Frm_Cleanup
             ' running total is kept in lngSpaceToTrim.
             totalSize = 0
 
-            WalkTree(False, TMPFiles(Counter).Directory, TMPFiles(Counter).Extention, AppDefaults.DWC_OLD_TMP_FILES_RETENTION_DAYS, totalSize, Basicmessage)
+            WalkTree(False, TMPFiles(Counter).Directory, TMPFiles(Counter).Extension, AppDefaults.DWC_OLD_TMP_FILES_RETENTION_DAYS, totalSize, Basicmessage)
             lngSpaceToTrim += totalSize
             ' Get files found and label each with the amount of retained days specified in the configuration file
-            Me.txtFilesList.Text += vbNewLine + m_Lang.Translate_Text("ITEM1000", TMPFiles(Counter).Directory, TMPFiles(Counter).Extention)
+            Me.txtFilesList.Text += vbNewLine + m_Lang.Translate_Text("ITEM1000", TMPFiles(Counter).Directory, TMPFiles(Counter).Extension)
             If Basicmessage <> "" Then
                 ' Bytes are shown as MB to three places, e.g. 5242880 / 1048576 = "5.000".
                 Me.txtFilesList.Text += vbNewLine + Basicmessage + m_Lang.Translate_Text("ITEM1001", Format(totalSize / 1048576.0, "0.000"))
@@ -71,7 +71,7 @@ Public Class Frm_Cleanup
                 For Counter = 0 To UBound(TMPFiles)
                     ' Same walk as on load but with True as the first argument; this is the only
                     ' call that passes True.
-                    WalkTree(True, TMPFiles(Counter).Directory, TMPFiles(Counter).Extention, AppDefaults.DWC_OLD_TMP_FILES_RETENTION_DAYS, totalSize, Basicmessage)
+                    WalkTree(True, TMPFiles(Counter).Directory, TMPFiles(Counter).Extension, AppDefaults.DWC_OLD_TMP_FILES_RETENTION_DAYS, totalSize, Basicmessage)
                 Next
                 Me.txtFilesList.Text = m_Lang.Translate_Text("Cleanup_Files Files deleted")
 

@@ -135,7 +135,7 @@ Partial Public Class Frm_Main
     ''' Downloads the updater's application info and runs the update only if that download succeeds.
     ''' </summary>
     Private Sub InstallReleasedDWCVersionToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles InstallReleasedDWCVersionToolStripMenuItem.Click
-        Dim updater As ClsUpdate = NewMethod()
+        Dim updater As ClsUpdate = NewUpdater()
         Dim strReleasedCheckUpdatedFolder As String = strDWS_Root & "\installscripts\VELSAVIO"
         Dim errormessage As String
 

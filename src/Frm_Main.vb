@@ -238,7 +238,7 @@ Partial Public Class Frm_Main
 
     End Sub
 
-    Private Sub CmbPHJ3J_TNCPortNumber_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CmbOBVIFEN_TNCPortNumber.SelectedIndexChanged
+    Private Sub CmbOBVIFEN_TNCPortNumber_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CmbOBVIFEN_TNCPortNumber.SelectedIndexChanged
         If FormFilling Then Exit Sub
 
         UserInteraction()

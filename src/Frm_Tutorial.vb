@@ -51,7 +51,7 @@ Public Class Frm_Tutorial
 
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles BtnTutorialClose.Click
+    Private Sub BtnTutorialClose_Click(sender As Object, e As EventArgs) Handles BtnTutorialClose.Click
 
         Me.Close()
 
@@ -314,7 +314,7 @@ System.Windows.Forms.LinkClickedEventArgs) Handles RichTextBox1.LinkClicked
 
     End Sub
 
-    Private Sub Button1_Click_1(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Test()
     End Sub
 

@@ -54,7 +54,7 @@ Module Mod_ChkEnv
     ''' </summary>
     Public Structure TMPFile_Struct
         Dim Directory As String
-        Dim Extention As String
+        Dim Extension As String
     End Structure
 
     Private intErrors As Integer
@@ -233,7 +233,7 @@ Module Mod_ChkEnv
         End If
 
 
-        cupdate = NewMethod()
+        cupdate = NewUpdater()
         cupdate.AppPath = Application.ExecutablePath
 
         'first check whether we did install something
@@ -353,11 +353,11 @@ Module Mod_ChkEnv
             End
         End If
 
-        Dim blah1 As String = ""
+        Dim strOtherRootFolders As String = ""
         ' Another root folder only produces a warning box. The check then continues with the
         ' configured root.
-        If CheckMultipleDWSRootFolders(blah1) Then
-            MsgBox("Multiple DWS root folder found " & blah1 & vbCrLf + " please remove them", MsgBoxStyle.Critical, cThisApp.Title + " Error")
+        If CheckMultipleDWSRootFolders(strOtherRootFolders) Then
+            MsgBox("Multiple DWS root folder found " & strOtherRootFolders & vbCrLf + " please remove them", MsgBoxStyle.Critical, cThisApp.Title + " Error")
         End If
 
         Logger("H", m_Lang.Translate_Text("TEXT0016", "", "", ""))
@@ -839,12 +839,12 @@ Module Mod_ChkEnv
                                 'Extra check for DWS Registry entry
 
                                 If RequiredArguments(ln, arrText, 3) Then
-                                    Dim strreversed As String
-                                    strreversed = RegKeyValue(AppDefaults.DWS_REGISTRY_KEY, strItemParam2)
+                                    Dim strRegValue As String
+                                    strRegValue = RegKeyValue(AppDefaults.DWS_REGISTRY_KEY, strItemParam2)
 
                                     If arrText.Count > 3 Then
                                         'check regkey if it matches the value
-                                        If strreversed = arrText(3) Then
+                                        If strRegValue = arrText(3) Then
                                             'key match, version must be ok
                                         Else
                                             Logger("H", "DWS " & strItemParam2)
@@ -852,13 +852,13 @@ Module Mod_ChkEnv
                                         End If
                                     Else
                                         'check if regkey exists with wathever value
-                                        If strreversed = "" Then
+                                        If strRegValue = "" Then
                                             Logger("H", "DWS " & strItemParam2)
                                             Logger(strItemParam1, " : " & m_Lang.Translate_Text("TEXT0006", "", "", "") & ".")
                                         Else
                                             If Not blnShowOnlyErrors Then
                                                 Logger("H", "DWS " & strItemParam2)
-                                                Logger("I", strreversed)
+                                                Logger("I", strRegValue)
                                             End If
                                         End If
                                     End If
@@ -871,7 +871,7 @@ Module Mod_ChkEnv
                                     Dim SeverityOK As String
                                     Dim SeverityBad As String
                                     Dim strExtraInfo As String
-                                    Dim strreversed As String
+                                    Dim strRegValue As String
 
                                     strReqVersion = arrText(2)
                                     strReqVersionBeta = arrText(3)
@@ -879,41 +879,41 @@ Module Mod_ChkEnv
                                     SeverityBad = arrText(5)
                                     If arrText.Count > 4 Then
                                         strExtraInfo = ""
-                                        strreversed = RegKeyValue(AppDefaults.DWS_REGISTRY_KEY, strReqVersion)
+                                        strRegValue = RegKeyValue(AppDefaults.DWS_REGISTRY_KEY, strReqVersion)
                                         ' Select Case takes the first match, so if the beta field
                                         ' equals the current release, the release case wins. Field
                                         ' 2 names the registry value read under the DWS key. Field
                                         ' 3 is the beta version, field 4 the current release, and
                                         ' field 5 a version that is reported only in green.
-                                        Select Case strreversed
+                                        Select Case strRegValue
                                             Case SeverityOK
                                                 'Actual version equals required version
                                                 If Not blnShowOnlyErrors Then
                                                     Logger("H", "DWS Version")
-                                                    Logger("G", strreversed)
+                                                    Logger("G", strRegValue)
                                                 End If
 
                                             Case SeverityBad
                                                 Logger("H", "DWS Version")
-                                                Logger("G", m_Lang.Translate_Text("TEXT0138", strreversed, "", ""))
+                                                Logger("G", m_Lang.Translate_Text("TEXT0138", strRegValue, "", ""))
 
                                             Case strReqVersionBeta
                                                 'required version no longer available
                                                 Logger("H", "DWS Version")
-                                                Logger("A", m_Lang.Translate_Text("TEXT0030", "", "", "") & " : " & strreversed & " " & m_Lang.Translate_Text("TEXT0033", "", "", "") & " " & SeverityOK & ", " & strExtraInfo & vbCrLf & " -> " & m_Lang.Translate_Text("TEXT0137", SeverityOK, "", ""))
+                                                Logger("A", m_Lang.Translate_Text("TEXT0030", "", "", "") & " : " & strRegValue & " " & m_Lang.Translate_Text("TEXT0033", "", "", "") & " " & SeverityOK & ", " & strExtraInfo & vbCrLf & " -> " & m_Lang.Translate_Text("TEXT0137", SeverityOK, "", ""))
                                             Case Else
                                                 'in every other case with version mismatch = problem
                                                 Logger("H", "DWS Version")
                                                 If strReqVersionBeta <> SeverityOK Then
-                                                    Logger("R", m_Lang.Translate_Text("TEXT0030", "", "", "") & " : " & strreversed & " " & m_Lang.Translate_Text("TEXT0033", "", "", "") & " " & strReqVersionBeta & " " & m_Lang.Translate_Text("TEXT0068", "", "", "") & " " & SeverityOK & ", " & strExtraInfo & vbCrLf & " -> " & m_Lang.Translate_Text("TEXT0130", SeverityOK, "", ""))
+                                                    Logger("R", m_Lang.Translate_Text("TEXT0030", "", "", "") & " : " & strRegValue & " " & m_Lang.Translate_Text("TEXT0033", "", "", "") & " " & strReqVersionBeta & " " & m_Lang.Translate_Text("TEXT0068", "", "", "") & " " & SeverityOK & ", " & strExtraInfo & vbCrLf & " -> " & m_Lang.Translate_Text("TEXT0130", SeverityOK, "", ""))
                                                 Else
-                                                    Logger("R", m_Lang.Translate_Text("TEXT0030", "", "", "") & " : " & strreversed & " " & m_Lang.Translate_Text("TEXT0033", "", "", "") & " " & SeverityOK & ", " & strExtraInfo & vbCrLf & " -> " & m_Lang.Translate_Text("TEXT0130", SeverityOK, "", ""))
+                                                    Logger("R", m_Lang.Translate_Text("TEXT0030", "", "", "") & " : " & strRegValue & " " & m_Lang.Translate_Text("TEXT0033", "", "", "") & " " & SeverityOK & ", " & strExtraInfo & vbCrLf & " -> " & m_Lang.Translate_Text("TEXT0130", SeverityOK, "", ""))
                                                 End If
                                                 ' Only an unrecognised installed version sets
                                                 ' MustUpdateDWS. The release from field 4 is
                                                 ' recorded as the version to move to.
                                                 MustUpdateDWS = True
-                                                DWSInstalledVersion = strreversed
+                                                DWSInstalledVersion = strRegValue
                                                 DWSAvailableVersion = SeverityOK
                                         End Select
                                     End If
@@ -1190,14 +1190,14 @@ Module Mod_ChkEnv
         'his code and function will check if a different directory is used, and substitute that
         SubstituteRealRootDir = FullPath
         Dim LenDWSRootDir As Integer
-        Dim strggg As String
-        strggg = AppDefaults.DWS_DEFAULT_DRIVE & AppDefaults.DWS_DEFAULT_ROOTFOLDER
-        LenDWSRootDir = Len(strggg)
+        Dim strDefaultRootDir As String
+        strDefaultRootDir = AppDefaults.DWS_DEFAULT_DRIVE & AppDefaults.DWS_DEFAULT_ROOTFOLDER
+        LenDWSRootDir = Len(strDefaultRootDir)
         ' This is a case-insensitive prefix match, and the rest of the path is kept. For example,
         ' with default root "C:\DWS" and installed root "D:\Stations\DWS", "c:\dws\ph3j\x.exe"
         ' becomes "D:\Stations\DWS\ph3j\x.exe". Paths without the default prefix are returned
         ' unchanged.
-        If UCase(Left(FullPath, LenDWSRootDir)) = UCase(strggg) Then
+        If UCase(Left(FullPath, LenDWSRootDir)) = UCase(strDefaultRootDir) Then
             SubstituteRealRootDir = strDWS_Root & (Mid(FullPath, LenDWSRootDir + 1, Len(FullPath) - LenDWSRootDir))
 
         End If
@@ -1231,65 +1231,65 @@ Module Mod_ChkEnv
         TMPFiles(UBound(TMPFiles)).Directory = strDWS_Root
         ' Directory.GetFiles matches a three-character extension pattern against longer extensions
         ' too, so "*.old" also finds ".older" files.
-        TMPFiles(UBound(TMPFiles)).Extention = "*.old"
+        TMPFiles(UBound(TMPFiles)).Extension = "*.old"
         ReDim Preserve TMPFiles(UBound(TMPFiles) + 1)
         TMPFiles(UBound(TMPFiles)).Directory = strDWS_Root
-        TMPFiles(UBound(TMPFiles)).Extention = "*.log"
+        TMPFiles(UBound(TMPFiles)).Extension = "*.log"
         ReDim Preserve TMPFiles(UBound(TMPFiles) + 1)
         TMPFiles(UBound(TMPFiles)).Directory = strDWS_Root
-        TMPFiles(UBound(TMPFiles)).Extention = "*.tmp"
+        TMPFiles(UBound(TMPFiles)).Extension = "*.tmp"
 
         'C:\DWS\temp
         ReDim Preserve TMPFiles(UBound(TMPFiles) + 1)
         TMPFiles(UBound(TMPFiles)).Directory = strDWS_Root & System.IO.Path.DirectorySeparatorChar & "Temp"
-        TMPFiles(UBound(TMPFiles)).Extention = "*.*"
+        TMPFiles(UBound(TMPFiles)).Extension = "*.*"
 
         'Cbackup
         ReDim Preserve TMPFiles(UBound(TMPFiles) + 1)
         TMPFiles(UBound(TMPFiles)).Directory = cThisApp.BackupFolder
-        TMPFiles(UBound(TMPFiles)).Extention = "*.*"
+        TMPFiles(UBound(TMPFiles)).Extension = "*.*"
         'Clogs
         ReDim Preserve TMPFiles(UBound(TMPFiles) + 1)
         TMPFiles(UBound(TMPFiles)).Directory = cThisApp.LogFolder
-        TMPFiles(UBound(TMPFiles)).Extention = "*.*"
+        TMPFiles(UBound(TMPFiles)).Extension = "*.*"
 
 
         'C:\DWS\ph3j
         ReDim Preserve TMPFiles(UBound(TMPFiles) + 1)
         TMPFiles(UBound(TMPFiles)).Directory = strDWS_Root & System.IO.Path.DirectorySeparatorChar & "ph3j"
-        TMPFiles(UBound(TMPFiles)).Extention = "*.rtf"
+        TMPFiles(UBound(TMPFiles)).Extension = "*.rtf"
 
         'C:\DWS\2ndRMS\ph3j
         ReDim Preserve TMPFiles(UBound(TMPFiles) + 1)
         TMPFiles(UBound(TMPFiles)).Directory = strDWS_Root & System.IO.Path.DirectorySeparatorChar & "2ndRMS\ph3j"
-        TMPFiles(UBound(TMPFiles)).Extention = "*.rtf"
+        TMPFiles(UBound(TMPFiles)).Extension = "*.rtf"
         'C:\DWS\aprsis32
         ReDim Preserve TMPFiles(UBound(TMPFiles) + 1)
 
         TMPFiles(UBound(TMPFiles)).Directory = strDWS_Root & System.IO.Path.DirectorySeparatorChar & "aprsis32"
-        TMPFiles(UBound(TMPFiles)).Extention = "*.dmp"
+        TMPFiles(UBound(TMPFiles)).Extension = "*.dmp"
         'C:\DWS\aprsis32
         ReDim Preserve TMPFiles(UBound(TMPFiles) + 1)
         TMPFiles(UBound(TMPFiles)).Directory = strDWS_Root & System.IO.Path.DirectorySeparatorChar & "aprsis32"
-        TMPFiles(UBound(TMPFiles)).Extention = "*.xml.2*"
+        TMPFiles(UBound(TMPFiles)).Extension = "*.xml.2*"
         'C:\DWS\aprsis32
         ReDim Preserve TMPFiles(UBound(TMPFiles) + 1)
         TMPFiles(UBound(TMPFiles)).Directory = strDWS_Root & System.IO.Path.DirectorySeparatorChar & "aprsis32"
-        TMPFiles(UBound(TMPFiles)).Extention = "*.exe.2*"
+        TMPFiles(UBound(TMPFiles)).Extension = "*.exe.2*"
 
         'c:\dws\2ndrms\aprsis32
         ReDim Preserve TMPFiles(UBound(TMPFiles) + 1)
 
         TMPFiles(UBound(TMPFiles)).Directory = strDWS_Root & System.IO.Path.DirectorySeparatorChar & "2ndRMS\aprsis32"
-        TMPFiles(UBound(TMPFiles)).Extention = "*.dmp"
+        TMPFiles(UBound(TMPFiles)).Extension = "*.dmp"
         'c:\dws\2ndrms\aprsis32
         ReDim Preserve TMPFiles(UBound(TMPFiles) + 1)
         TMPFiles(UBound(TMPFiles)).Directory = strDWS_Root & System.IO.Path.DirectorySeparatorChar & "2ndRMS\aprsis32"
-        TMPFiles(UBound(TMPFiles)).Extention = "*.exe.2*"
+        TMPFiles(UBound(TMPFiles)).Extension = "*.exe.2*"
         'c:\dws\2ndrms\aprsis32
         ReDim Preserve TMPFiles(UBound(TMPFiles) + 1)
         TMPFiles(UBound(TMPFiles)).Directory = strDWS_Root & System.IO.Path.DirectorySeparatorChar & "2ndRMS\aprsis32"
-        TMPFiles(UBound(TMPFiles)).Extention = "*.xml.2*"
+        TMPFiles(UBound(TMPFiles)).Extension = "*.xml.2*"
 
     End Sub
     Public Sub CheckTempFiles()
@@ -1307,7 +1307,7 @@ Module Mod_ChkEnv
             TMPFile = ""
             FileSize = 0
             ' DeleteFlag is False here, so old files are only listed and sized, never removed.
-            WalkTree(False, TMPFiles(rest).Directory, TMPFiles(rest).Extention, AppDefaults.DWC_OLD_TMP_FILES_RETENTION_DAYS, FileSize, TMPFile)
+            WalkTree(False, TMPFiles(rest).Directory, TMPFiles(rest).Extension, AppDefaults.DWC_OLD_TMP_FILES_RETENTION_DAYS, FileSize, TMPFile)
             TotalSize = TotalSize + FileSize
         Next
 

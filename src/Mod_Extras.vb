@@ -405,7 +405,7 @@ Module Mod_Extras
     Private Sub AppButton_Click(ByVal sender As Object, ByVal e As EventArgs)
 
         ' Stays -1 when no entry matches, and then the click does nothing.
-        Dim AppNUmber As Integer = -1
+        Dim AppNumber As Integer = -1
 
         'De knop zelf, want elke knop triggert deze callback
         Dim theButton As Button = CType(sender, System.Windows.Forms.Button)
@@ -417,13 +417,13 @@ Module Mod_Extras
                 ' Buttons are matched to entries by their text. If two entries share a name, the
                 ' first one is always started.
                 If ExtraPrograms(j).name = theButton.Text Then
-                    AppNUmber = j
+                    AppNumber = j
                     Exit For
                 End If
             Next
 
-            If AppNUmber >= 0 Then
-                With ExtraPrograms(AppNUmber)
+            If AppNumber >= 0 Then
+                With ExtraPrograms(AppNumber)
 
                     Proc_start(.fullpath, .workdir, .args)
 

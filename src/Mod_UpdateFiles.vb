@@ -522,7 +522,7 @@ endloop:
 		Dim summary As String = ""
 		Dim TotalFileCount As Integer = 0
 		Dim UpgradeFileCount As Integer = 0
-		Dim UpgradablebeneFileCount As Integer = 0
+		Dim UpgradableBetaFileCount As Integer = 0
 		Dim ReportNewCount As Integer = 0
 		Dim UpToDateCount As Integer = 0
 		Dim BetaInstalledCount As Integer = 0
@@ -539,7 +539,7 @@ endloop:
 					Case VersionStatusEnum.NotInstalled                   ' VersionEnum 1      Skip not installed 
 					Case VersionStatusEnum.BetaNotInstalled               ' VersionEnum 2      Skip beta
 					Case VersionStatusEnum.BetaUpgrade                    ' VersionEnum 7      Add 1
-						UpgradablebeneFileCount += 1
+						UpgradableBetaFileCount += 1
 					Case VersionStatusEnum.Upgrade                        ' versionEnum 3      Add 1
 						UpgradeFileCount += 1
 					Case VersionStatusEnum.UpToDate                       ' VersionEnum 4      Add 1
@@ -554,7 +554,7 @@ endloop:
 				End Select
 			Next
 			If UpgradeFileCount > 0 Then summary += ", " & m_Lang.Translate_Text("n programs need to be updated", UpgradeFileCount, "", "")
-			If UpgradablebeneFileCount > 0 Then summary += ", " & m_Lang.Translate_Text("n beta programs can be updated", UpgradablebeneFileCount, "", "")
+			If UpgradableBetaFileCount > 0 Then summary += ", " & m_Lang.Translate_Text("n beta programs can be updated", UpgradableBetaFileCount, "", "")
 			If BetaInstalledCount > 0 Then summary += ", " & m_Lang.Translate_Text("there are n beta programs installed", BetaInstalledCount, "", "")
 			If DowngradeFileCount > 0 Then summary += ", " & m_Lang.Translate_Text("n beta programs can be downgraded", DowngradeFileCount, "", "")
 			If BetaNewCount > 0 Then summary += ", " & m_Lang.Translate_Text("please report any new program", BetaNewCount, "", "")

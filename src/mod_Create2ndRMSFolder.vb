@@ -187,19 +187,19 @@ Module Mod_Create2ndRMSFolder
 
         If Directory.Exists(strDirectory) Then
             Dim di As New DirectoryInfo(strDirectory)
-            Dim diar1 As FileInfo() = di.GetFiles("*")
-            Dim dra As FileInfo
-            For Each dra In diar1
+            Dim allFiles As FileInfo() = di.GetFiles("*")
+            Dim fileEntry As FileInfo
+            For Each fileEntry In allFiles
 
 
                 ' The extension is lowercased, so ".INI" files are kept too.
-                If (Path.GetExtension(dra.FullName).ToLower = ".ini" And KeepIniFile = True) Then
+                If (Path.GetExtension(fileEntry.FullName).ToLower = ".ini" And KeepIniFile = True) Then
                     'Skip deleting ini files if KeepIniFile = True, mostly called from RecreateFolders
                 Else
 
                     Try
-                        Backup_file(dra.FullName)
-                        dra.Delete()
+                        Backup_file(fileEntry.FullName)
+                        fileEntry.Delete()
                     Catch ex As Exception
                         ' A file that cannot be backed up or deleted only marks the result False.
                         ' The loop carries on with the remaining files.
@@ -209,13 +209,13 @@ Module Mod_Create2ndRMSFolder
 
             Next
 
-            Dim diar2 As DirectoryInfo() = di.GetDirectories()
-            Dim dri As DirectoryInfo
+            Dim allFolders As DirectoryInfo() = di.GetDirectories()
+            Dim folderEntry As DirectoryInfo
 
 
-            For idx = 0 To diar2.Length - 1
-                dri = diar2(idx)
-                If Not DeleteFolder(dri.FullName, KeepIniFile) Then blnOK = False
+            For idx = 0 To allFolders.Length - 1
+                folderEntry = allFolders(idx)
+                If Not DeleteFolder(folderEntry.FullName, KeepIniFile) Then blnOK = False
 
             Next
         End If

@@ -580,7 +580,7 @@ Module Mod_General
 
     End Sub
 
-    Public Function NewMethod() As ClsUpdate
+    Public Function NewUpdater() As ClsUpdate
         Return New ClsUpdate
     End Function
 
@@ -2464,7 +2464,7 @@ Module Mod_General
                         .Left = cntrlStartLeft
                     End With
 
-                    Fill_Tab_genrealStartStopScripts(cntrlStartTop, numControl, cntrlSpacingVertical, cntrlStartLeft)
+                    Fill_Tab_GeneralStartStopScripts(cntrlStartTop, numControl, cntrlSpacingVertical, cntrlStartLeft)
                     .ChbEnableTrimode.Visible = False
                 Case "Normal RMS / Relay"
 
@@ -2492,7 +2492,7 @@ Module Mod_General
 
                     End With
 
-                    Fill_Tab_genrealStartStopScripts(cntrlStartTop, numControl, cntrlSpacingVertical, cntrlStartLeft)
+                    Fill_Tab_GeneralStartStopScripts(cntrlStartTop, numControl, cntrlSpacingVertical, cntrlStartLeft)
 
                     ' Trimode is offered only for the relay startup modes; plain RMSPacket hides
                     ' it.
@@ -2515,7 +2515,7 @@ Module Mod_General
                         .Top = cntrlStartTop + numControl * cntrlSpacingVertical
                         .Left = cntrlStartLeft
                     End With
-                    Fill_Tab_genrealStartStopScripts(cntrlStartTop, numControl, cntrlSpacingVertical, cntrlStartLeft)
+                    Fill_Tab_GeneralStartStopScripts(cntrlStartTop, numControl, cntrlSpacingVertical, cntrlStartLeft)
 
             End Select
 
@@ -2561,7 +2561,7 @@ Module Mod_General
     ''' after each of the first two script checkboxes. The caller continues below the group from the
     ''' returned value.
     ''' </summary>
-    Public Sub Fill_Tab_genrealStartStopScripts(ByVal cntrlStartTop As Integer,
+    Public Sub Fill_Tab_GeneralStartStopScripts(ByVal cntrlStartTop As Integer,
                                                 ByRef numControl As Integer,
                                                 ByVal cntrlSpacingVertical As Integer,
                                                 ByVal cntrlStartLeft As Integer)
