@@ -75,7 +75,7 @@ Public Class Frm_CheckEnv
         Select Case TheCheckStatus
             ' Statuses 1 to 4 fall through to the commandline handling; any other value jumps past
             ' it.
-            Case 1, 2, 3, 4
+            Case CheckStatus.Green, CheckStatus.Beta, CheckStatus.Amber, CheckStatus.Red
 
             Case Else
                 GoTo End_of_CLI
@@ -85,7 +85,7 @@ Public Class Frm_CheckEnv
         ' Only statuses 1 and 2 carry out the commandline; for other statuses a given commandline
         ' is just logged as ignored.
         Select Case TheCheckStatus
-            Case 1, 2
+            Case CheckStatus.Green, CheckStatus.Beta
                 ' The status is captured before the CLI steps so EndProgramAfterCLIStart can put
                 ' it back for any status other than 4.
                 Dim CheckStatusBefore As Integer = TheCheckStatus
@@ -247,12 +247,12 @@ End_of_CLI:
     Public Sub EndProgramAfterCLIStart(SavedStatus As Integer)
         Dim CloseDWCAfterSeconds As Integer = 10
         Select Case TheCheckStatus
-            Case 3
+            Case CheckStatus.Amber
                 Logger("I", m_Lang.Translate_Text("CLI_Correct_Warnings_In_DWC", CloseDWCAfterSeconds))
                 TheCheckStatus = SavedStatus
                 BtnCheckEnvContinue.Visible = True
 
-            Case 4
+            Case CheckStatus.Red
                 Logger("H", m_Lang.Translate_Text("CLI_DWC_Will_Close_After", CloseDWCAfterSeconds))
 
                 ' With CloseDWCAfterSeconds = 10 this waits 1000 * 10 = 10,000 ms.
@@ -272,7 +272,7 @@ End_of_CLI:
         BtnCheckEnvContinue.Enabled = False
 
         Select Case TheCheckStatus
-            Case 1, 2, 3
+            Case CheckStatus.Green, CheckStatus.Beta, CheckStatus.Amber
                 ' Lets pending window messages run before the main form is loaded.
                 Application.DoEvents()
 
@@ -280,7 +280,7 @@ End_of_CLI:
                 'Open the Main_Frm
                 Frm_Main.Laad_FrmMain()
                 Me.Hide()
-            Case 4
+            Case CheckStatus.Red
                 End ' Stop program and thus not call classe : FormClosingEventArgs
         End Select
     End Sub

@@ -151,19 +151,19 @@ Module Mod_ChkEnv
             Select Case Severity
 
                 Case "R" 'RED
-                    intIndicator = 4
+                    intIndicator = CheckStatus.Red
                     intErrors = intErrors + 1
                     .SelectionBackColor = Status_Color_Red
                     strLog = m_Lang.Translate_Text("TEXT0000", "", "", "") & " " & strLog
 
                 Case "A" 'AMBER
-                    intIndicator = 3
+                    intIndicator = CheckStatus.Amber
                     intWarnings = intWarnings + 1
                     .SelectionBackColor = Status_Color_Amber
                     strLog = m_Lang.Translate_Text("TEXT0001", "", "", "") & " " & strLog
 
                 Case "G" 'GREEN
-                    intIndicator = 1
+                    intIndicator = CheckStatus.Green
                     .SelectionBackColor = Status_Color_Green
                     ' Green entries get the TEXT0002 prefix only when all results are shown. In
                     ' errors-only mode the green line is appended without a prefix.
@@ -171,17 +171,17 @@ Module Mod_ChkEnv
                         strLog = m_Lang.Translate_Text("TEXT0002", "", "", "") & " " & strLog
                     End If
                 Case "H" 'HEADER
-                    intIndicator = 1
+                    intIndicator = CheckStatus.Green
                     .SelectionBackColor = Status_Color_Header
                     ' A header starts a new line and ends with " : ", so the next entry is
                     ' appended on the same line as its header.
                     strLog = vbCrLf & strLog & " : "
 
                 Case "I" 'INFO
-                    intIndicator = 1
+                    intIndicator = CheckStatus.Green
                     .SelectionBackColor = Status_Color_Information
                 Case "B" 'BETA
-                    intIndicator = 2
+                    intIndicator = CheckStatus.Beta
                     .SelectionBackColor = Status_Color_Beta
                     If Not blnShowOnlyErrors Then
                         strLog = m_Lang.Translate_Text("TEXT0002", "", "", "") & ": " & strLog
@@ -190,7 +190,7 @@ Module Mod_ChkEnv
                 ' severity field in the check file, gets the unknown colour. It does not count as
                 ' an error or warning and does not raise the status.
                 Case Else
-                    intIndicator = 0
+                    intIndicator = CheckStatus.Unknown
                     .SelectionBackColor = Status_Color_Unknown
             End Select
 
@@ -1058,7 +1058,7 @@ Module Mod_ChkEnv
         ' Only values 1 to 4 are handled. If nothing was logged after the reset, the status stays
         ' at -1, and the button text and blnEnvironmentCheck keep their earlier values.
         Select Case TheCheckStatus
-            Case 1
+            Case CheckStatus.Green
                 Frm_CheckEnv.TimerContinueButton.Interval = 1000
                 Frm_CheckEnv.TimerContinueButton.Enabled = True
                 Frm_CheckEnv.BtnCheckEnvContinue.Text = m_Lang.Translate_Text("TEXT0023", "", "", "")
@@ -1066,7 +1066,7 @@ Module Mod_ChkEnv
                 Logger("G", m_Lang.Translate_Text("TEXT0024", "", "", ""))
 
                 blnEnvironmentCheck = True
-            Case 2
+            Case CheckStatus.Beta
                 Frm_CheckEnv.TimerContinueButton.Interval = 1000
                 Frm_CheckEnv.TimerContinueButton.Enabled = True
                 Frm_CheckEnv.BtnCheckEnvContinue.Text = m_Lang.Translate_Text("TEXT0023", "", "", "")
@@ -1074,7 +1074,7 @@ Module Mod_ChkEnv
                 Logger("B", m_Lang.Translate_Text("Check env, Beta update available", "", "", ""))
 
                 blnEnvironmentCheck = True
-            Case 3
+            Case CheckStatus.Amber
                 ' Warnings and errors stop the automatic continue timer, so the user has to press
                 ' the button.
                 Frm_CheckEnv.TimerContinueButton.Enabled = False
@@ -1085,7 +1085,7 @@ Module Mod_ChkEnv
                 Logger("A", " " & m_Lang.Translate_Text("TEXT0066", CStr(intWarnings), "", ""))
 
                 blnEnvironmentCheck = False
-            Case 4
+            Case CheckStatus.Red
                 Frm_CheckEnv.TimerContinueButton.Enabled = False
                 Frm_CheckEnv.BtnCheckEnvContinue.Text = m_Lang.Translate_Text("TEXT0022", CStr(intErrors), "", "")
 
