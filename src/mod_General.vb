@@ -860,7 +860,7 @@ Module Mod_General
             '
             ' delete all possible old language menu options
             '
-            For Each itm As ToolStripDropDownItem In CType(.OptionsToolStripMenuItem, ToolStripMenuItem).DropDownItems.OfType(Of ToolStripDropDownItem)()
+            For Each itm As ToolStripDropDownItem In .OptionsToolStripMenuItem.DropDownItems.OfType(Of ToolStripDropDownItem)()
                 ' Old language items are cleared first, so calling this again does not add a
                 ' second set.
                 If itm.Name = "LanguageToolStripMenuItem" Then
@@ -875,12 +875,11 @@ Module Mod_General
                 Dim newLangMenuitem As New ToolStripMenuItem
                 newLangMenuitem.Text = mySplit
                 newLangMenuitem.Name = mySplit
-                Dim menuitem As ToolStripMenuItem = newLangMenuitem
-                For Each sm As ToolStripMenuItem In CType(.OptionsToolStripMenuItem, ToolStripMenuItem).DropDownItems.OfType(Of ToolStripDropDownItem)()
+                For Each sm As ToolStripMenuItem In .OptionsToolStripMenuItem.DropDownItems.OfType(Of ToolStripDropDownItem)()
                     If sm.Name = "LanguageToolStripMenuItem" Then
-                        DirectCast(sm, ToolStripDropDownItem).DropDownItems.Add(menuitem)
+                        sm.DropDownItems.Add(newLangMenuitem)
                         ' Each new item gets exactly one Click handler, added as it is created.
-                        AddHandler menuitem.Click, AddressOf Frm_Main.MyLanguageMenuItems_Click
+                        AddHandler newLangMenuitem.Click, AddressOf Frm_Main.MyLanguageMenuItems_Click
                     End If
                 Next
             Next
