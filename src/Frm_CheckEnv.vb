@@ -266,7 +266,7 @@ End_of_CLI:
         End Select
     End Sub
 
-    Private Sub BtnContinue_Click(sender As Object, e As EventArgs) Handles BtnCheckEnvContinue.Click
+    Private Sub BtnCheckEnvContinue_Click(sender As Object, e As EventArgs) Handles BtnCheckEnvContinue.Click
         ' The button is disabled first so a second click can't open the main form twice; a status
         ' outside 1 to 4 leaves it disabled and does nothing more.
         BtnCheckEnvContinue.Enabled = False
@@ -289,7 +289,7 @@ End_of_CLI:
     ''' Each tick counts down by one. Starting from 5, the ticks give 4, 3 and 2, so the main form
     ''' opens on the third tick.
     ''' </summary>
-    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles TimerContinueButton.Tick
+    Private Sub TimerContinueButton_Tick(sender As Object, e As EventArgs) Handles TimerContinueButton.Tick
         KeepFormOpenTime -= 1
         Me.BtnCheckEnvContinue.Text = m_Lang.Translate_Text("TEXT0023") & " (" & KeepFormOpenTime & ")"
 
@@ -303,7 +303,7 @@ End_of_CLI:
             KeepFormOpenTime = 6
         End If
     End Sub
-    Private Sub BtnClipboard_Click(sender As Object, e As EventArgs) Handles BtnCheckEnvClipboard.Click
+    Private Sub BtnCheckEnvClipboard_Click(sender As Object, e As EventArgs) Handles BtnCheckEnvClipboard.Click
         ' copy to clipboard
         CopyToClipboard(strCheckLogAll)
     End Sub

@@ -95,7 +95,7 @@ Partial Public Class Frm_Main
     End Sub
 
 
-    Private Sub DWSWebsiteToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TELROTIAWebsiteToolStripMenuItem.Click
+    Private Sub TELROTIAWebsiteToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TELROTIAWebsiteToolStripMenuItem.Click
         Dim strURL As String
 
         strURL = AppDefaults.DWS_URL

@@ -122,12 +122,12 @@ Partial Public Class Frm_Main
         Refresh()
     End Sub
 
-    Private Sub TxbLocLocation_TextChanged(sender As Object, e As EventArgs) Handles TxbDualLocation.TextChanged
+    Private Sub TxbDualLocation_TextChanged(sender As Object, e As EventArgs) Handles TxbDualLocation.TextChanged
         UserInteraction()
         WinlinkConfig.Sitedata.Location = TxbDualLocation.Text
     End Sub
 
-    Private Sub TxbLocTeam_TextChanged(sender As Object, e As EventArgs) Handles TxbDualTeam.TextChanged
+    Private Sub TxbDualTeam_TextChanged(sender As Object, e As EventArgs) Handles TxbDualTeam.TextChanged
         UserInteraction()
         WinlinkConfig.Sitedata.Team = TxbDualTeam.Text
     End Sub
@@ -210,7 +210,7 @@ Partial Public Class Frm_Main
         End If
     End Sub
 
-    Private Sub RdbVHFViaTCP_CheckedChanged(sender As Object, e As EventArgs) Handles RdbDualWELDEDEX_VHFViaTCP.CheckedChanged
+    Private Sub RdbDualWELDEDEX_VHFViaTCP_CheckedChanged(sender As Object, e As EventArgs) Handles RdbDualWELDEDEX_VHFViaTCP.CheckedChanged
         If FormFilling Then Exit Sub
 
         UserInteraction()
@@ -243,7 +243,7 @@ Partial Public Class Frm_Main
         End If
     End Sub
 
-    Private Sub RdbUHFViaTCP_CheckedChanged(sender As Object, e As EventArgs) Handles RdbDualWELDEDEX_UHFViaTCP.CheckedChanged
+    Private Sub RdbDualWELDEDEX_UHFViaTCP_CheckedChanged(sender As Object, e As EventArgs) Handles RdbDualWELDEDEX_UHFViaTCP.CheckedChanged
         If FormFilling Then Exit Sub
 
         UserInteraction()
@@ -278,7 +278,7 @@ Partial Public Class Frm_Main
         Frm_Recreate2ndRMSFolder.Show()
     End Sub
 
-    Private Sub TxbUHFFrequency_TextChanged(sender As Object, e As EventArgs) Handles TxbDualUHFFrequency.TextChanged
+    Private Sub TxbDualUHFFrequency_TextChanged(sender As Object, e As EventArgs) Handles TxbDualUHFFrequency.TextChanged
         Dim UHFFrequencyLength As Integer = 7
 
         If FormFilling Then Exit Sub
@@ -297,7 +297,7 @@ Partial Public Class Frm_Main
 
     End Sub
 
-    Private Sub TxbVHFFrequency_TextChanged(sender As Object, e As EventArgs) Handles TxbDualVHFFrequency.TextChanged
+    Private Sub TxbDualVHFFrequency_TextChanged(sender As Object, e As EventArgs) Handles TxbDualVHFFrequency.TextChanged
         Dim VHFFrequencyLength As Integer = 7
 
         If FormFilling Then Exit Sub
@@ -313,7 +313,7 @@ Partial Public Class Frm_Main
         End If
     End Sub
 
-    Private Sub RdbRMSRelayRadioOnly_CheckedChanged(sender As Object, e As EventArgs) Handles RdbRMSRelayRadioOnlyLocalMessageHub.CheckedChanged
+    Private Sub RdbRMSRelayRadioOnlyLocalMessageHub_CheckedChanged(sender As Object, e As EventArgs) Handles RdbRMSRelayRadioOnlyLocalMessageHub.CheckedChanged
         If FormFilling Then Exit Sub
         UserInteraction()
         ' RmsRelayOperatingMode is kept as a string code from "1" to "5", one per operating-mode
@@ -322,13 +322,13 @@ Partial Public Class Frm_Main
 
     End Sub
 
-    Private Sub RbdRMSRelayRadioForwarding_CheckedChanged(sender As Object, e As EventArgs) Handles RdbRMSRelayRadioForwardingNoCMS.CheckedChanged
+    Private Sub RdbRMSRelayRadioForwardingNoCMS_CheckedChanged(sender As Object, e As EventArgs) Handles RdbRMSRelayRadioForwardingNoCMS.CheckedChanged
         If FormFilling Then Exit Sub
         UserInteraction()
         WinlinkConfig.Sitedata.RmsRelayOperatingMode = "4"
     End Sub
 
-    Private Sub RdbRMSRelayHold_CheckedChanged(sender As Object, e As EventArgs) Handles RdbRMSRelayHoldForInternetStoreMessages.CheckedChanged
+    Private Sub RdbRMSRelayHoldForInternetStoreMessages_CheckedChanged(sender As Object, e As EventArgs) Handles RdbRMSRelayHoldForInternetStoreMessages.CheckedChanged
         If FormFilling Then Exit Sub
         UserInteraction()
         WinlinkConfig.Sitedata.RmsRelayOperatingMode = "3"
@@ -361,7 +361,7 @@ Partial Public Class Frm_Main
     End Sub
 
 
-    Private Sub RdbRMSOnlyWhenInternetAvailable_CheckedChanged(sender As Object, e As EventArgs) Handles RdbRMSRelayOnlyAcceptWhenInternetAvailable.CheckedChanged
+    Private Sub RdbRMSRelayOnlyAcceptWhenInternetAvailable_CheckedChanged(sender As Object, e As EventArgs) Handles RdbRMSRelayOnlyAcceptWhenInternetAvailable.CheckedChanged
         If FormFilling Then Exit Sub
         UserInteraction()
         WinlinkConfig.Sitedata.RmsRelayOperatingMode = "1"
@@ -476,7 +476,7 @@ Partial Public Class Frm_Main
     End Sub
 
     ''' <summary>
-    ''' Only marks user activity. Switching back to COM is recorded by RdbVHFViaTCP_CheckedChanged,
+    ''' Only marks user activity. Switching back to COM is recorded by RdbDualWELDEDEX_VHFViaTCP_CheckedChanged,
     ''' which also fires when that button becomes unchecked.
     ''' </summary>
     Private Sub RdbVHFViaCom_CheckedChanged(sender As Object, e As EventArgs) Handles RdbVHFViaCom.CheckedChanged
@@ -555,7 +555,7 @@ Partial Public Class Frm_Main
 
     End Sub
 
-    Private Sub TxbRMSFrequency_TextChanged(sender As Object, e As EventArgs) Handles TxbSingleRMSFrequency.TextChanged
+    Private Sub TxbSingleRMSFrequency_TextChanged(sender As Object, e As EventArgs) Handles TxbSingleRMSFrequency.TextChanged
 
         Dim VHFFrequencyLength As Integer = 7
 

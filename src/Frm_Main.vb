@@ -299,7 +299,7 @@ Partial Public Class Frm_Main
         SingleStation.TNCTCPPort = TxtWELDEDEX_TNC_TCPPort.Text
     End Sub
 
-    Private Sub TxtTeam_TextChanged(sender As Object, e As EventArgs) Handles TxbSingleTeam.TextChanged
+    Private Sub TxbSingleTeam_TextChanged(sender As Object, e As EventArgs) Handles TxbSingleTeam.TextChanged
         If FormFilling Then Exit Sub
 
         UserInteraction()

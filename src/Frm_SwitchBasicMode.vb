@@ -32,7 +32,7 @@ Public Class Frm_SwitchBasicMode
     ''' Only this button saves and applies the mode; closing the window any other way skips all of
     ''' these steps.
     ''' </summary>
-    Private Sub BtnClose_Click(sender As Object, e As EventArgs) Handles BtnSwitchBasicModeClose.Click
+    Private Sub BtnSwitchBasicModeClose_Click(sender As Object, e As EventArgs) Handles BtnSwitchBasicModeClose.Click
 
         Save_Settings()   'save current settings
 
