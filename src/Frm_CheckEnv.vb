@@ -213,7 +213,7 @@ Public Class Frm_CheckEnv
 
                         Logger("H", m_Lang.Translate_Text("CLI_Run_Start_Script"))
                         ' run this script
-                        Proc_start(strDWS_Root & "\Startup\Start_Winlink_noautostartafterreboot.vbs", strDWS_Root & "\Startup\", "auto")
+                        Proc_start(strDWS_Root & C_DWC_STARTUP_FOLDER & "\" & C_StartScriptNameNoAuto, strDWS_Root & C_DWC_STARTUP_FOLDER & "\", "auto")
                         Logger("G", "OK")
                         EndProgramAfterCLIStart(CheckStatusBefore)
                         Return

@@ -656,7 +656,7 @@ Partial Public Class Frm_Main
             WinlinkConfigFiles()
             CreateScript()
             ShowActionSummary(m_Lang.Translate_Text("CLI_Set_All_Config_Files"), StrLoggingFile)
-            Proc_start(strDWS_Root & "\Startup\Start_Winlink_noautostartafterreboot.vbs", strDWS_Root & "\Startup\", "auto")
+            Proc_start(strDWS_Root & C_DWC_STARTUP_FOLDER & "\" & C_StartScriptNameNoAuto, strDWS_Root & C_DWC_STARTUP_FOLDER & "\", "auto")
         End If
         Do_translate_button_startstop()
     End Sub

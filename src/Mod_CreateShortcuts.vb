@@ -46,7 +46,7 @@ Module Mod_CreateShortcuts
     ''' </summary>
     Public Sub RecreateDWSShortcuts()
 
-        CreateShortcut("Start Winlink", strDWS_Root & "\Startup\Start_Winlink_noautostartafterreboot.vbs", strDWS_Root & "\Startup", "", strDWS_Root & "\Icons\dws.ico")
+        CreateShortcut("Start Winlink", strDWS_Root & C_DWC_STARTUP_FOLDER & "\" & C_StartScriptNameNoAuto, strDWS_Root & C_DWC_STARTUP_FOLDER, "", strDWS_Root & "\Icons\dws.ico")
 
         CreateShortcut("DWC", Windows.Forms.Application.ExecutablePath, Windows.Forms.Application.StartupPath, "", "")
 

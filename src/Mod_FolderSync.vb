@@ -72,7 +72,7 @@ Module Mod_FolderSync
 
     Sub Init()
         ResetFolderLists()
-        SyncFolder.FolderName = strDWS_Root & Path.DirectorySeparatorChar & "SyncedFolder"
+        SyncFolder.FolderName = strDWS_Root & Path.DirectorySeparatorChar & C_DWS_SYNCED_FOLDER
         SyncFolder.Url = AppDefaults.DWS_SYNC_URL
         ' Lowercased once here and passed in every server query.
         SyncFolder.Organization = WinlinkConfig.Sitedata.Organization.ToLower()

@@ -22,12 +22,12 @@ Module Mod_VBS_Script
     ''' </summary>
     Public Sub CreateScript()
 
-        before_startup_script = "before_dwc_startup.cmd"
-        after_startup_script = "after_dwc_startup.cmd"
-        startupPath = DWC.strDWS_Root & "\Startup"
+        before_startup_script = C_DWC_BEFORE_STARTUP
+        after_startup_script = C_DWC_AFTER_STARTUP
+        startupPath = DWC.strDWS_Root & C_DWC_STARTUP_FOLDER
 
-        start_script = "Start_Winlink.vbs"
-        start_script_noautostart = "Start_Winlink_noautostartafterreboot.vbs"
+        start_script = C_StartScriptNameAuto
+        start_script_noautostart = C_StartScriptNameNoAuto
         ' False overwrites any existing file. The Startup folder must already exist, or
         ' StreamWriter throws.
         streamWriter = New System.IO.StreamWriter(startupPath & System.IO.Path.DirectorySeparatorChar & start_script, False)

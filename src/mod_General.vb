@@ -353,7 +353,7 @@ Module Mod_General
         ' only when the option is set and the .cmd file exists.
         If Sitedata.UseDWCAfterShutdownScript Then
             'execute After shutdown script when defined
-            Dim scriptName As String = strDWS_Root & "\Startup" & System.IO.Path.DirectorySeparatorChar & "after_dwc_shutdown.cmd"
+            Dim scriptName As String = strDWS_Root & C_DWC_STARTUP_FOLDER & System.IO.Path.DirectorySeparatorChar & C_DWC_AFTER_SHUTDOWN
             If My.Computer.FileSystem.FileExists(scriptName) Then
                 Dim processInfoAfterDWCShutdown As New System.Diagnostics.ProcessStartInfo
                 processInfoAfterDWCShutdown.FileName = scriptName
@@ -697,10 +697,10 @@ Module Mod_General
         With PH3J_Packet
             .Default_PA_RemoteHost = "xxx.xxx.xxx.xxx"
             .Default_PA_RemotePort = "8100"
-            .Default_MonRXPort = "5858"
-            .Default_MonTXPort = "5959"
-            .Default_RXTXPort = "8100"
-            .Default_TXPort = "5757"
+            .Default_MonRXPort = C_PH3J_MONRXPORT
+            .Default_MonTXPort = C_PH3J_MONTXPORT
+            .Default_RXTXPort = C_PH3J_RXTXPORT
+            .Default_TXPort = C_PH3J_TXPORT
             .Default_TNCTCPPort = "5656"
 
         End With
@@ -2577,7 +2577,7 @@ Module Mod_General
             With .ChbBeforeStartup
                 ' Each script checkbox is enabled only when its .cmd file exists in the DWS root
                 ' Startup folder, and the stored option ticks it only in that case.
-                If My.Computer.FileSystem.FileExists(strDWS_Root & "\Startup" & System.IO.Path.DirectorySeparatorChar & "before_dwc_startup.cmd") Then
+                If My.Computer.FileSystem.FileExists(strDWS_Root & C_DWC_STARTUP_FOLDER & System.IO.Path.DirectorySeparatorChar & C_DWC_BEFORE_STARTUP) Then
                     .Enabled = True
                     If Sitedata.UseDWCBeforeStartupScript Then
                         .Checked = True
@@ -2588,7 +2588,7 @@ Module Mod_General
             End With
             numControl = numControl + 1
             With .ChbAfterStartup
-                If My.Computer.FileSystem.FileExists(strDWS_Root & "\Startup" & System.IO.Path.DirectorySeparatorChar & "after_dwc_startup.cmd") Then
+                If My.Computer.FileSystem.FileExists(strDWS_Root & C_DWC_STARTUP_FOLDER & System.IO.Path.DirectorySeparatorChar & C_DWC_AFTER_STARTUP) Then
                     .Enabled = True
                     If Sitedata.UseDWCAfterStartupScript Then
                         .Checked = True
@@ -2599,7 +2599,7 @@ Module Mod_General
             End With
             numControl = numControl + 1
             With .ChbAfterShutdown
-                If My.Computer.FileSystem.FileExists(strDWS_Root & "\Startup" & System.IO.Path.DirectorySeparatorChar & "after_dwc_shutdown.cmd") Then
+                If My.Computer.FileSystem.FileExists(strDWS_Root & C_DWC_STARTUP_FOLDER & System.IO.Path.DirectorySeparatorChar & C_DWC_AFTER_SHUTDOWN) Then
                     .Enabled = True
                     If Sitedata.UseDWCAfterShutdownScript Then
                         .Checked = True
