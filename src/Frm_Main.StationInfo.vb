@@ -531,26 +531,24 @@ Partial Public Class Frm_Main
     ''' accepted key and yellow a rejected one.
     ''' </summary>
     Private Sub CmbProfiles_KeyPress(sender As Object, e As KeyPressEventArgs) Handles CmbProfiles.KeyPress
-        Dim pLightPink As Color = Color.LightPink
-        Dim pLightYellow As Color = Color.LightYellow
 
         Select Case e.KeyChar
             Case "A"c To "Z"c
-                CmbProfiles.BackColor = pLightPink
+                CmbProfiles.BackColor = Color.LightPink
             Case "a"c To "z"c
-                CmbProfiles.BackColor = pLightPink
+                CmbProfiles.BackColor = Color.LightPink
                 e.KeyChar = UCase(e.KeyChar)
             Case "0"c To "9"c
-                CmbProfiles.BackColor = pLightPink
+                CmbProfiles.BackColor = Color.LightPink
             Case "-"c
-                CmbProfiles.BackColor = pLightPink
+                CmbProfiles.BackColor = Color.LightPink
             Case "_"c
-                CmbProfiles.BackColor = pLightPink
+                CmbProfiles.BackColor = Color.LightPink
             Case ControlChars.Back
-                CmbProfiles.BackColor = pLightPink
+                CmbProfiles.BackColor = Color.LightPink
             Case Else
                 e.KeyChar = ""
-                CmbProfiles.BackColor = pLightYellow
+                CmbProfiles.BackColor = Color.LightYellow
         End Select
 
     End Sub
