@@ -814,8 +814,7 @@ Public Class ClsLanguage
     End Sub
 
     Private Function TimeStamp() As String
-        Dim Moment As String = Date.Now.ToString("yyyy-MM-dd HH:mm:ss")
-        Return Moment
+        Return Date.Now.ToString("yyyy-MM-dd HH:mm:ss")
     End Function
 
     Private Structure LanguagesType
