@@ -585,7 +585,7 @@ Module Mod_General
     End Function
 
     Public Function GetAppDataPath() As String
-        Dim dummy As String
+        Dim productDataPath As String
         Dim allUserAppDataPath As String
 
         ' AllUsersApplicationData ends in a version folder. Cutting at the last separator keeps
@@ -597,17 +597,17 @@ Module Mod_General
         ' remove trailing version number as we must not use version specific folder in ProgramDataRoot
         ' 
 
-        dummy = allUserAppDataPath.Substring(0, allUserAppDataPath.LastIndexOf(System.IO.Path.DirectorySeparatorChar))
+        productDataPath = allUserAppDataPath.Substring(0, allUserAppDataPath.LastIndexOf(System.IO.Path.DirectorySeparatorChar))
 
         ' Directory.Delete without recursion removes only an empty folder. A non-empty or locked
         ' folder raises, and the empty Catch leaves it in place.
-        If System.IO.Directory.Exists(dummy & System.IO.Path.DirectorySeparatorChar & Application.ProductVersion) Then
+        If System.IO.Directory.Exists(productDataPath & System.IO.Path.DirectorySeparatorChar & Application.ProductVersion) Then
             Try
-                System.IO.Directory.Delete(dummy & System.IO.Path.DirectorySeparatorChar & Application.ProductVersion)
+                System.IO.Directory.Delete(productDataPath & System.IO.Path.DirectorySeparatorChar & Application.ProductVersion)
             Catch ex As Exception
             End Try
         End If
-        Return dummy
+        Return productDataPath
 
     End Function
 
